@@ -1,0 +1,50 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents SalesPeriodToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReleaseNotesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendFeedbackToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesPeriodBETATermsOfUseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AboutSalesPeriodBETAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents uxCaptionVersion As System.Windows.Forms.Label
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents uxTree As System.Windows.Forms.TreeView
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents uxInformation As System.Windows.Forms.TextBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+    Friend WithEvents uxGridTriggers As System.Windows.Forms.DataGridView
+    Friend WithEvents uxGridSources As System.Windows.Forms.DataGridView
+    Friend WithEvents uxSourceTriggerCreationDateTime As System.Windows.Forms.Label
+    Friend WithEvents uxSourceTriggerCreator As System.Windows.Forms.Label
+    Friend WithEvents uxSourceTriggerName As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents uxUserInfo As System.Windows.Forms.Label
+    Friend WithEvents SignOutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents timerAlerts As System.Windows.Forms.Timer
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents uxGridAlerts As System.Windows.Forms.DataGridView
+    Friend WithEvents uxSelectAllAlerts As System.Windows.Forms.CheckBox
+    Friend WithEvents uxDeleteAlerts As System.Windows.Forms.Button
+    Friend WithEvents uxAddToArchive As System.Windows.Forms.Button
+End Class
