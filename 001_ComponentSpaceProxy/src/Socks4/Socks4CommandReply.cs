@@ -65,7 +65,7 @@ namespace ComponentSpace.Proxy.Socks4
 				if (count > minimumReplyLength)
 				{
 					destinationPort = Bits.Read16(binaryReader);
-					IPAddress ipAddress = new IPAddress(Bits.Read32(binaryReader));
+					IPAddress ipAddress = new IPAddress(binaryReader.ReadBytes(4));
 					destinationAddress = ipAddress.ToString();
 				}
 				else

@@ -158,7 +158,7 @@ namespace ComponentSpace.Proxy.Socks5
 
                 // Any nonzero status fails the handshake; the proxy normally closes the connection
                 // after that.
-                if (socks5UsernamePasswordReply.AuthenticationStatus != AuthenticationStatus.Success)
+                if (socks5UsernamePasswordReply.AuthenticationStatus != AuthenticationStatus.Successful)
                 {
                     string trace = "The proxy server failed to authenticate the user.";
                     Proxy.Trace(trace);
@@ -232,7 +232,7 @@ namespace ComponentSpace.Proxy.Socks5
 
 				// The reply code is checked only after parsing, so a malformed bound address fails
 				// first even on success.
-				if (socks5CommandReply.ReplyCode != ReplyCode.Success)
+				if (socks5CommandReply.ReplyCode != ReplyCode.Succeeded)
 				{
 					string trace = "The proxy server returned the error code - " + socks5CommandReply.ReplyCode;
 					Proxy.Trace(trace);
