@@ -34,6 +34,8 @@ namespace ComponentSpace.Proxy.Http
                 // The writer is neither closed nor disposed, because that would close the network
                 // stream.
                 StreamWriter streamWriter = new StreamWriter(tcpClient.GetStream());
+                // HTTP lines end in CR LF; the default is Environment.NewLine, a bare LF on Mono.
+                streamWriter.NewLine = "\r\n";
 
                 StringBuilder stringBuilder = new StringBuilder();
                 // The port is appended as given, for example "example.com:443".
