@@ -24,7 +24,7 @@ Partial Public Class MainForm
                 .Text = My.Settings.ApplicationTitle
                 .ShowDialog(Me)
             End With
-            If DialogResult = System.Windows.Forms.DialogResult.No Then
+            If frm.DialogResult = System.Windows.Forms.DialogResult.No Then
                 e.Cancel = True
             Else
                 NotifyIcon1.Visible = False

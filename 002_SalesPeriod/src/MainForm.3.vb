@@ -457,7 +457,7 @@ Partial Public Class MainForm
       End If
    End Sub
 
-   Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+   Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged, TabControl3.SelectedIndexChanged
 
       ' The tabcontrol default displays nothing at the bottom when there are no rows
       If TabControl1.SelectedIndex = 0 And uxGridSources.Rows.Count > 0 Then

@@ -109,6 +109,79 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Binds the alerts grid to the trigger's active alerts when active is True, and the archive
+    ''' grid to its archived alerts when archived is True, newest first. Trigger 0 matches no alert,
+    ''' so it empties the grids; alerts of removed triggers and sources stay out.
+    ''' </summary>
+    Private Sub DisplayAlertsByTrigger(ByVal triggerId As Integer, ByVal active As Boolean, ByVal archived As Boolean)
+
+        Dim filter As String = "lnk_OrderDetails_SalesPeriod_Sources_TriggerId = " & triggerId & _
+                               " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" & _triggerIdsToSkip & _
+                               ") And SourceId not in (" & _sourceIdsToSkip & ") And lnk_AlertStatusId = "
+
+        If active Then
+
+            uxGridAlerts.DataSource = New DataView(_mainDataSet.Tables("Alerts"), filter & alertsActive, "Alert_DateTimeStamp Desc", DataViewRowState.CurrentRows)
+
+            ' The buttons and caption follow the row count, as GetNewUpdates sets them.
+            Dim hasAlerts As Boolean = uxGridAlerts.Rows.Count > 0
+            uxSelectAllAlerts.Enabled = hasAlerts
+            uxAddToArchive.Enabled = hasAlerts
+            uxDeleteAlerts.Enabled = hasAlerts
+            uxMarkRead.Enabled = hasAlerts
+            uxMarkUnread.Enabled = hasAlerts
+            uxExportToCsvActiveAlerts.Enabled = hasAlerts
+            If hasAlerts Then
+                uxCaptionActiveAlerts.Text = uxGridAlerts.Rows.Count.ToString & " active alert(s)."
+            Else
+                uxCaptionActiveAlerts.Text = "No active alerts."
+            End If
+
+        End If
+
+        If archived Then
+
+            uxGridArchiveAlerts.DataSource = New DataView(_mainDataSet.Tables("Alerts"), filter & alertsArchived, "Alert_DateTimeStamp Desc", DataViewRowState.CurrentRows)
+
+            Dim hasArchived As Boolean = uxGridArchiveAlerts.Rows.Count > 0
+            uxSelectAllArchiveAlerts.Enabled = hasArchived
+            uxDeleteArchiveAlerts.Enabled = hasArchived
+            uxUnArchive.Enabled = hasArchived
+            uxExportToCsvArchiveAlerts.Enabled = hasArchived
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws the tree nodes of each alert's source and trigger in bold. Source nodes are keyed by
+    ''' the source id, and trigger nodes by the source id followed by the trigger id, as
+    ''' AddUpdateSourcesTriggers adds them; alerts whose nodes are gone are passed over.
+    ''' </summary>
+    Private Sub BoldSourcesTriggersFont(ByVal alerts As DataView)
+
+        Dim sourceNode, triggerNode As TreeNode
+
+        For Each alert As DataRowView In alerts
+
+            sourceNode = uxTree.Nodes("HeadNode").Nodes(alert("SourceId").ToString())
+
+            If sourceNode IsNot Nothing Then
+
+                sourceNode.NodeFont = New Font(Me.Font, FontStyle.Bold)
+                triggerNode = sourceNode.Nodes(alert("SourceId").ToString() & alert("lnk_OrderDetails_SalesPeriod_Sources_TriggerId").ToString())
+
+                If triggerNode IsNot Nothing Then
+                    triggerNode.NodeFont = New Font(Me.Font, FontStyle.Bold)
+                End If
+
+            End If
+
+        Next
+
+    End Sub
+
 #End Region
 
 
@@ -354,9 +427,62 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Closes the alert channel, forgets the signed-in customer and all data, and goes back to the
+    ''' sign-in window with the not-signed-in tray icon.
+    ''' </summary>
+    Public Sub signOut()
+
+        TimerChechTCPConnection.Enabled = False
+        timerAlerts.Enabled = False
+
+        If loginForm.client IsNot Nothing Then
+            loginForm.client.Client.Close()
+            loginForm.client = Nothing
+        End If
+
+        uxGridSources.DataSource = Nothing
+        uxGridTriggers.DataSource = Nothing
+        uxGridAlerts.DataSource = Nothing
+        uxGridArchiveAlerts.DataSource = Nothing
+        uxTree.Nodes.Clear()
+        uxInformation.Text = String.Empty
+        uxInformation.Tag = Nothing
+        uxCaptionActiveAlerts.Text = String.Empty
+        _mainDataSet = Nothing
+        alertsView = Nothing
+        currentAlert = 0
+
+        customer = New Customer
+        isSignedIn = False
+        _isSignInSucceeded = False
+        _hasInitiated = False
+        _hasNewAlerts = False
+        _UserAlertTimeStamp = 0
+        _ServerAlertTimeStamp = 0
+        _UserTriggerTimeStamp = 0
+        _ServerTriggerTimeStamp = 0
+        _UserSourceTimeStamp = 0
+        _ServerSourceTimeStamp = 0
+        _serverAlertId = 0
+        _userAlertId = 0
+        _triggerIdsToSkip = "0"
+        _sourceIdsToSkip = "0"
+        _SourcesExpanded = String.Empty
+
+        With NotifyIcon1
+            .Icon = My.Resources.NotLoggedin_16x16
+            .Text = "SalesPeriod (not signed in)"
+        End With
+
+        Me.Hide()
+        loginForm.Show()
+
+    End Sub
+
 #End Region
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click, menuContextExit.Click
         Me.Close()
     End Sub
 
@@ -387,6 +513,83 @@ Partial Public Class MainForm
 
     Private Sub SalesPeriodBETATermsOfUseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesPeriodBETATermsOfUseToolStripMenuItem.Click
         System.Diagnostics.Process.Start("www.vendor.example/support/app/help/docs/termsofuse.aspx")
+    End Sub
+
+    Private Sub CheckForUpdatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
+        System.Diagnostics.Process.Start("www.vendor.example/support/app/help/updates/")
+    End Sub
+
+    Private Sub ProxySettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProxySettingsToolStripMenuItem.Click
+        Dim form2 As Settings = New Settings
+        form2.uxTabs.SelectedTab = form2.uxProxyPage
+        form2.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Brings the window back from the tray as a click on the pop-up does, and sets the tray menu
+    ''' as MainForm_Resize does for a shown window. As in MainForm_Resize, nothing is shown before a
+    ''' sign-in succeeded.
+    ''' </summary>
+    Private Sub menuContextOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuContextOpen.Click, OpenToolStripMenuItem.Click, OpenToolStripMenuItem1.Click
+        If Not _isSignInSucceeded Then Return
+        taskbarNotifier1_TextClick(sender, e)
+        menuContextOpen.Enabled = False
+        MenucontextHide.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' The balloon tells the user to click the tray icon to open the window. Only the left button
+    ''' opens it, as the right one shows the tray menu.
+    ''' </summary>
+    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
+        If e.Button = MouseButtons.Left Then menuContextOpen_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Hides the window to the tray, as minimizing does in MainForm_Resize.
+    ''' </summary>
+    Private Sub MenucontextHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenucontextHide.Click
+        Me.Hide()
+        MenucontextHide.Enabled = False
+        menuContextOpen.Enabled = True
+    End Sub
+
+    Private Sub menuContextSignIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuContextSignIn.Click
+        ' While signed in the sign-in window has nothing to do.
+        If isSignedIn Then Return
+        loginForm.WindowState = FormWindowState.Normal
+        loginForm.Show()
+        loginForm.Activate()
+    End Sub
+
+    ''' <summary>
+    ''' A socket that polls readable with nothing to read was closed by the server. Connecting
+    ''' blocks, and Tick runs on the UI thread, so the channel is opened again on a pool thread.
+    ''' </summary>
+    Private Sub TimerChechTCPConnection_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerChechTCPConnection.Tick
+        If loginForm.client.Client.Poll(0, SelectMode.SelectRead) AndAlso loginForm.client.Client.Available = 0 Then
+            ThreadPool.QueueUserWorkItem(AddressOf ReconnectChannel)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Connects the alert channel again and tells the server whose it is, so that its pushes
+    ''' resume. A server still away is tried again on the next tick.
+    ''' </summary>
+    Private Sub ReconnectChannel(ByVal state As Object)
+        Try
+            loginForm.OpenChannel()
+            loginForm.SendMessage("[Initialized]|" & customer.SalesPeriodId.ToString() & "|")
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' AddUpdateSourcesTriggers narrows and widens the tree by one to refresh its display; the
+    ''' resize redraws it.
+    ''' </summary>
+    Private Sub uxTree_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles uxTree.Resize
+        uxTree.Refresh()
     End Sub
 
     ''' <summary>
@@ -461,6 +664,152 @@ Partial Public Class MainForm
 
     Private Sub uxDeleteArchiveAlerts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxDeleteArchiveAlerts.Click
         UpdateAlertStatus(2, uxGridArchiveAlerts)
+    End Sub
+
+    Private Sub uxUnArchive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxUnArchive.Click
+        UpdateAlertStatus(1, uxGridArchiveAlerts)
+    End Sub
+
+    Private Sub uxMarkRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxMarkRead.Click
+        UpdateAlertState(AlertState.Read)
+    End Sub
+
+    Private Sub uxMarkUnread_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxMarkUnread.Click
+        UpdateAlertState(AlertState.New)
+    End Sub
+
+    ''' <summary>
+    ''' As uxGridTriggers_CellClick does for triggers, a click on a row shows its alert in the bottom
+    ''' pane. A click on a tick box changes the tick only after CellClick, and only when it lands on
+    ''' the box, so the tick is read once the click is done.
+    ''' </summary>
+    Private Sub uxGridAlerts_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles uxGridAlerts.CellClick, uxGridArchiveAlerts.CellClick
+        If e.RowIndex = -1 Then Exit Sub
+        Dim grid As DataGridView = CType(sender, DataGridView)
+        UpdateBottomPaneInformation(If(grid Is uxGridAlerts, Type.Alerts, Type.ArchiveAlerts), e.RowIndex)
+        If TypeOf grid.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
+            Me.BeginInvoke(New Action(Of DataGridViewCell)(AddressOf AlertTickClicked), grid.Rows(e.RowIndex).Cells(e.ColumnIndex))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A tick cleared while Select All is ticked clears Select All too, and _AlertUnselected keeps
+    ''' the Select All handlers from clearing the other rows.
+    ''' </summary>
+    Private Sub AlertTickClicked(ByVal tick As DataGridViewCell)
+        Dim selectAll As CheckBox = If(tick.DataGridView Is uxGridAlerts, uxSelectAllAlerts, uxSelectAllArchiveAlerts)
+        If selectAll.Checked AndAlso Not CBool(tick.EditedFormattedValue) Then
+            _AlertUnselected = True
+            selectAll.Checked = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' KeyDown comes before the grid moves, so the row that the Up or Down key makes current is
+    ''' worked out here and shown in the bottom pane, as a click shows it.
+    ''' </summary>
+    Private Sub uxGridAlerts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles uxGridAlerts.KeyDown, uxGridArchiveAlerts.KeyDown
+        Dim grid As DataGridView = CType(sender, DataGridView)
+        If grid.CurrentRow Is Nothing Or (e.KeyCode <> Keys.Up And e.KeyCode <> Keys.Down) Then Exit Sub
+        Dim rowIndex As Integer = grid.CurrentRow.Index + If(e.KeyCode = Keys.Down, 1, -1)
+        If rowIndex >= 0 AndAlso rowIndex < grid.Rows.Count Then
+            UpdateBottomPaneInformation(If(grid Is uxGridAlerts, Type.Alerts, Type.ArchiveAlerts), rowIndex)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Marks the ticked alerts of the alerts grid new or read on the server and in _mainDataSet.
+    ''' As UpdateAlertStatus does, the nodes of their trigger and source are then bold only while
+    ''' new active alerts are left under them, and the tray icon tells whether any is left at all.
+    ''' </summary>
+    Private Sub UpdateAlertState(ByVal state As AlertState)
+
+        Dim alertIds As New StringBuilder
+        Dim triggerId As String = ""
+        Dim sourceId As String = ""
+        Dim newAlerts As String
+        Dim sourceNode As TreeNode
+
+        ' The grid shows the alerts of one trigger, so all ticked rows share a trigger and source.
+        For Each row As DataGridViewRow In uxGridAlerts.Rows
+            If CBool(row.Cells("SelectAlerts").Value) Then
+                If alertIds.Length > 0 Then alertIds.Append(",")
+                alertIds.Append(row.Cells("AlertId").Value.ToString())
+                triggerId = row.Cells("lnk_TriggerId").Value.ToString()
+                sourceId = row.Cells("lnk_Trigger_SourceId").Value.ToString()
+            End If
+        Next
+
+        If alertIds.Length = 0 Then
+            MsgBox("No alerts are selected.", MsgBoxStyle.OkOnly, My.Settings.ApplicationTitle)
+            Return
+        End If
+
+        Try
+            Me.InitiateWebService()
+            ' The service takes either one alert id or a list of them; the list is sent here.
+            Me.salesPeriodService.UpdateAlertState(0, alertIds.ToString(), state)
+
+            For Each strAlertId As String In alertIds.ToString().Split(",")
+                _mainDataSet.Tables("Alerts").Rows.Find(strAlertId).Item("lnk_AlertStateId") = state
+            Next
+
+            newAlerts = "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" & _triggerIdsToSkip & ") and SourceId not in (" & _sourceIdsToSkip & ")"
+            sourceNode = uxTree.Nodes("HeadNode").Nodes(sourceId)
+            sourceNode.Nodes(sourceId & triggerId).NodeFont = New Font(Me.Font, If(New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and lnk_OrderDetails_SalesPeriod_Sources_TriggerId = " & triggerId, vbNullString, DataViewRowState.CurrentRows).Count > 0, FontStyle.Bold, FontStyle.Regular))
+            sourceNode.NodeFont = New Font(Me.Font, If(New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and SourceId = " & sourceId, vbNullString, DataViewRowState.CurrentRows).Count > 0, FontStyle.Bold, FontStyle.Regular))
+            _hasNewAlerts = New DataView(_mainDataSet.Tables("Alerts"), newAlerts, vbNullString, DataViewRowState.CurrentRows).Count > 0
+            Me.NotifyIcon1.Icon = If(_hasNewAlerts, My.Resources.RunningALERT_16x16, My.Resources.RunningNOAlert_16x16)
+
+        Catch ex As Exception
+            MsgBox("Unable to update alerts. Please try again.", MsgBoxStyle.OkCancel, My.Settings.ApplicationTitle)
+        Finally
+            If Not Me.salesPeriodService Is Nothing Then Me.salesPeriodService.Dispose()
+            salesPeriodService = Nothing
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a file name and exports the grid of the clicked button to it.
+    ''' </summary>
+    Private Sub uxExportToCsv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxExportToCsvActiveAlerts.Click, uxExportToCsvArchiveAlerts.Click
+        Using dialog As New SaveFileDialog
+            dialog.Filter = "CSV files (*.csv)|*.csv"
+            dialog.DefaultExt = "csv"
+            If dialog.ShowDialog(Me) = DialogResult.OK Then
+                ExportToCsv(If(sender Is uxExportToCsvActiveAlerts, uxGridAlerts, uxGridArchiveAlerts), dialog.FileName)
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Writes the grid's visible columns to fileName as the grid shows them, header row first and
+    ''' one line a row. A field holding a comma or a quote is quoted, its quotes doubled; the image
+    ''' column that marks new alerts gives an empty field.
+    ''' </summary>
+    Private Sub ExportToCsv(ByVal grid As DataGridView, ByVal fileName As String)
+        Dim csv As New StringBuilder
+        Dim field As String
+        ' Row -1 stands for the header row.
+        For rowIndex As Integer = -1 To grid.Rows.Count - 1
+            Dim fields As New Generic.List(Of String)
+            For Each column As DataGridViewColumn In grid.Columns
+                If column.Visible Then
+                    If rowIndex = -1 Then
+                        field = column.HeaderText
+                    ElseIf TypeOf column Is DataGridViewImageColumn Then
+                        field = String.Empty
+                    Else
+                        field = Convert.ToString(grid.Rows(rowIndex).Cells(column.Index).FormattedValue)
+                    End If
+                    If field.Contains(",") Or field.Contains("""") Then field = """" & field.Replace("""", """""") & """"
+                    fields.Add(field)
+                End If
+            Next
+            csv.AppendLine(String.Join(",", fields))
+        Next
+        IO.File.WriteAllText(fileName, csv.ToString())
     End Sub
 
     ''' <summary>

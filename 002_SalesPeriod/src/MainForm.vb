@@ -77,6 +77,25 @@ Partial Public Class MainForm
     ''' </summary>
     Private proxyVerifier As Thread
 
+    ''' <summary>
+    ''' The grid whose row UpdateBottomPaneInformation shows.
+    ''' </summary>
+    Friend Enum Type
+        Sources
+        Triggers
+        Alerts
+        ArchiveAlerts
+    End Enum
+
+    ''' <summary>
+    ''' Values of lnk_AlertStateId: a new alert is unread until the user marks, archives or deletes
+    ''' it.
+    ''' </summary>
+    Friend Enum AlertState
+        [New] = 1
+        Read = 2
+    End Enum
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -243,6 +243,24 @@ Namespace My
                 Me("ProxyAuthentication") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost")>  _
+        Public ReadOnly Property AlertServerName() As String
+            Get
+                Return CType(Me("AlertServerName"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("8732")>  _
+        Public ReadOnly Property AlertServerPort() As Integer
+            Get
+                Return CType(Me("AlertServerPort"),Integer)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,95 @@
+Imports System.Configuration
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's own forms against the stand-ins that build.sh starts: signs in through
+''' LoginForm, answers the modal dialogs the program shows, pumps the window messages, and gives
+''' the stand-in operator commands through the pipe it reads.
+''' </summary>
+Module Harness
+
+    ''' <summary>The captions or message texts of the dialogs answered since the last Answer call.</summary>
+    Public Answered As New List(Of String)
+    Private WithEvents answerTimer As New System.Windows.Forms.Timer With {.Interval = 50}
+    Private answerResult As DialogResult = DialogResult.OK
+
+    ''' <summary>
+    ''' Mono's settings provider reads the test runner's own .config; the stand-ins' addresses are
+    ''' copied from the test assembly's, which is the program's app.config, each time the settings
+    ''' are loaded (MainForm_Resize reloads them).
+    ''' </summary>
+    Private testConfig As ClientSettingsSection = ConfigurationManager.GetSection("applicationSettings/SalesPeriod.My.MySettings")
+
+    Sub New()
+        AddHandler SalesPeriod.My.MySettings.Default.SettingsLoaded, AddressOf ApplyTestConfig
+        ApplyTestConfig(Nothing, Nothing)
+    End Sub
+
+    Private Sub ApplyTestConfig(ByVal sender As Object, ByVal e As EventArgs)
+        For Each setting As SettingElement In testConfig.Settings
+            SalesPeriod.My.MySettings.Default(setting.Name) = Convert.ChangeType(setting.Value.ValueXml.InnerText, SalesPeriod.My.MySettings.Default.Properties(setting.Name).PropertyType)
+        Next
+    End Sub
+
+    Function SignIn(Optional ByVal user As String = "demo", Optional ByVal password As String = "demo123") As LoginForm
+        answerTimer.Start()
+        Dim login As New LoginForm
+        login.Show()
+        login.uxUserName.Text = user
+        login.uxPassword.Text = password
+        login.uxSignIn.PerformClick()
+        Return login
+    End Function
+
+    Sub SignOut(ByVal login As LoginForm)
+        If login.mainForm.isSignedIn Then login.mainForm.signOut()
+        login.Hide()
+    End Sub
+
+    ''' <summary>Answers every modal dialog that opens from now on with the given result.</summary>
+    Sub Answer(ByVal result As DialogResult)
+        Answered.Clear()
+        answerResult = result
+        answerTimer.Start()
+    End Sub
+
+    Private Sub answerTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerTimer.Tick
+        For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If form.Modal Then
+                Dim message As FieldInfo = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Answered.Add(If(message Is Nothing, form.Text, CStr(message.GetValue(form))))
+                form.DialogResult = answerResult
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Pumps window messages until the condition holds or ten seconds pass.</summary>
+    Function Pump(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline As Date = Date.Now.AddSeconds(10)
+        Do Until condition()
+            If Date.Now > deadline Then Return False
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>Gives the stand-in one operator command.</summary>
+    Sub Standin(ByVal command As String)
+        File.AppendAllText(Environment.GetEnvironmentVariable("SALESPERIOD_STANDIN_COMMANDS"), command & vbLf)
+    End Sub
+
+    ''' <summary>Calls a private member of the form, as its event would.</summary>
+    Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).GetValue(target)
+    End Function
+
+End Module
