@@ -18,12 +18,15 @@ mkfifo "$WORK/commands"
 dotnet stubs/SalesPeriodStandIn/bin/Release/net10.0/SalesPeriodStandIn.dll < "$WORK/commands" > "$WORK/standin.log" 2>&1 &
 STANDIN=$!
 exec 3> "$WORK/commands"
-trap 'exec 3>&-; kill $STANDIN 2>/dev/null; rm -rf "$WORK"' EXIT
+# The SOCKS 5 proxy that the channel test signs in through.
+microsocks -i 127.0.0.1 -p 11081 -u proxyuser -P proxypass > "$WORK/microsocks.log" 2>&1 &
+PROXY=$!
+trap 'exec 3>&-; kill $STANDIN $PROXY 2>/dev/null; rm -rf "$WORK"' EXIT
 for i in $(seq 50); do
   (echo > /dev/tcp/127.0.0.1/8732) 2>/dev/null && break
   sleep 0.2
 done
 
 mkdir "$WORK/home"
-HOME="$WORK/home" SALESPERIOD_STANDIN_COMMANDS="$WORK/commands" MONO_IOMAP=all \
+HOME="$WORK/home" SALESPERIOD_STANDIN_COMMANDS="$WORK/commands" SALESPERIOD_STANDIN_LOG="$WORK/standin.log" MONO_IOMAP=all \
   xvfb-run -a mono "$RUNNER" 002_SalesPeriod/tests/bin/Release/net48/SalesPeriod.Tests.dll

@@ -80,7 +80,10 @@ Module Harness
 
     ''' <summary>Gives the stand-in one operator command.</summary>
     Sub Standin(ByVal command As String)
-        File.AppendAllText(Environment.GetEnvironmentVariable("SALESPERIOD_STANDIN_COMMANDS"), command & vbLf)
+        Using pipe As New FileStream(Environment.GetEnvironmentVariable("SALESPERIOD_STANDIN_COMMANDS"), FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            Dim bytes() As Byte = Text.Encoding.ASCII.GetBytes(command & vbLf)
+            pipe.Write(bytes, 0, bytes.Length)
+        End Using
     End Sub
 
     ''' <summary>Calls a private member of the form, as its event would.</summary>

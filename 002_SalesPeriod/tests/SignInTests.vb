@@ -1,3 +1,5 @@
+Imports System.IO
+
 Public Class SignInTests
 
     <Fact>
@@ -9,9 +11,11 @@ Public Class SignInTests
             Assert.False(login.Visible)
             Assert.Equal("Harborview Outfitters Inc.", main.uxTree.Nodes("HeadNode").Text)
             Assert.Equal(3, main.uxTree.Nodes("HeadNode").Nodes.Count)
-            Assert.True(main.uxGridSources.Rows.Count > 0)
+            Assert.Equal(3, main.uxGridSources.Rows.Count)
             Assert.StartsWith("Source Name: ", main.uxInformation.Text)
+            ' Source 12 has new alerts: its node is bold and the tray shows the alert icon.
             Assert.True(main.uxTree.Nodes("HeadNode").Nodes("12").NodeFont.Bold)
+            Assert.Equal(SalesPeriod.My.Resources.RunningALERT_16x16.ToBitmap().GetPixel(8, 8), main.NotifyIcon1.Icon.ToBitmap().GetPixel(8, 8))
         Finally
             SignOut(login)
         End Try
@@ -28,6 +32,52 @@ Public Class SignInTests
         Assert.False(login.mainForm.Visible)
         Assert.Null(login.client)
         login.Close()
+    End Sub
+
+    <Fact>
+    Sub SignOutGoesBackToTheSignInWindowAndSignsInAgain()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        main.signOut()
+        Assert.False(main.Visible)
+        Assert.True(login.Visible)
+        Assert.Null(login.client)
+        Assert.Equal(0, main.uxTree.Nodes.Count)
+        Assert.Equal("SalesPeriod (not signed in)", main.NotifyIcon1.Text)
+        login.uxPassword.Text = "demo123"
+        login.uxSignIn.PerformClick()
+        Assert.True(main.Visible)
+        Assert.Equal(3, main.uxTree.Nodes("HeadNode").Nodes.Count)
+        SignOut(login)
+    End Sub
+
+    <Fact>
+    Sub TheAlertChannelGoesThroughTheSocksProxyThatTheSettingsName()
+        ' build.sh runs microsocks on 127.0.0.1:11081 with this user and password.
+        Dim settings As SalesPeriod.My.MySettings = SalesPeriod.My.MySettings.Default
+        settings.EnableSOCKSProxy = True
+        settings.ProxySocksVersion = 5
+        settings.ProxyServerName = "127.0.0.1"
+        settings.ProxyPortNumber = 11081
+        settings.ProxyAuthentication = True
+        settings.ProxyUserName = "proxyuser"
+        settings.ProxyPassword = "wrong"
+        Try
+            Answer(DialogResult.OK)
+            Dim refused As LoginForm = SignIn()
+            Assert.False(refused.mainForm.isSignedIn)
+            Assert.Equal("Unable to sign in. Please check your connection and try again.", Answered.Single())
+            refused.Close()
+            settings.ProxyPassword = "proxypass"
+            Dim login As LoginForm = SignIn()
+            Assert.True(login.mainForm.isSignedIn)
+            Assert.Equal(11081, CType(login.client.Client.RemoteEndPoint, Net.IPEndPoint).Port)
+            SignOut(login)
+        Finally
+            settings.EnableSOCKSProxy = False
+            settings.ProxyAuthentication = False
+            settings.Save()
+        End Try
     End Sub
 
 End Class

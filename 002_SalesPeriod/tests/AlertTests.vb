@@ -1,0 +1,164 @@
+Imports System.IO
+Imports SalesPeriod.com.zalvovan.secure
+
+Public Class AlertTests
+
+    Private Shared Function Alerts(ByVal main As MainForm) As DataTable
+        Return CType(Field(main, "_mainDataSet"), DataSet).Tables("Alerts")
+    End Function
+
+    Private Shared Function Bound(ByVal grid As DataGridView, ByVal column As String) As List(Of String)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, DataRowView)(column).ToString()).ToList()
+    End Function
+
+    ''' <summary>Has the stand-in add an alert to trigger 21 and waits until the program merged it.</summary>
+    Private Shared Function PushAlert(ByVal main As MainForm, ByVal company As String) As DataRow
+        Standin("alert 21 " & company & " Doe Jane")
+        Assert.True(Pump(Function() Alerts(main).Select("Alert_CompanyName = '" & company & "'").Length = 1))
+        Return Alerts(main).Select("Alert_CompanyName = '" & company & "'")(0)
+    End Function
+
+    ''' <summary>Shows source 11's triggers (21 and 22) and trigger 21's alerts, as a click on its row does.</summary>
+    Private Shared Sub ClickSource11(ByVal main As MainForm)
+        Dim index As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("11")
+        CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, index))
+    End Sub
+
+    Private Shared Sub Tick(ByVal grid As DataGridView, ByVal column As String, ByVal alertId As Object)
+        Dim index As Integer = Bound(grid, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId").IndexOf(alertId.ToString())
+        grid.Rows(index).Cells(column).Value = True
+    End Sub
+
+    <Fact>
+    Sub DisplayAlertsByTriggerShowsItsActiveAndArchivedAlertsNewestFirst()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            CallPrivate(main, "DisplayAlertsByTrigger", 22, True, True)
+            Assert.NotEmpty(Bound(main.uxGridAlerts, "lnk_AlertStatusId"))
+            Assert.All(Bound(main.uxGridAlerts, "lnk_AlertStatusId"), Sub(status) Assert.Equal("1", status))
+            Assert.All(Bound(main.uxGridAlerts, "lnk_OrderDetails_SalesPeriod_Sources_TriggerId"), Sub(id) Assert.Equal("22", id))
+            Dim dates As List(Of Date) = main.uxGridAlerts.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CDate(CType(row.DataBoundItem, DataRowView)("Alert_DateTimeStamp"))).ToList()
+            Assert.Equal(dates.OrderByDescending(Function(d) d), dates)
+            Assert.Equal(main.uxGridAlerts.Rows.Count & " active alert(s).", main.uxCaptionActiveAlerts.Text)
+            Assert.True(main.uxAddToArchive.Enabled)
+            Assert.Equal(New List(Of String) From {"4"}, Bound(main.uxGridArchiveAlerts, "lnk_AlertStatusId").Distinct().ToList())
+            Assert.True(main.uxUnArchive.Enabled)
+
+            ' Only the grid asked for is bound again.
+            CallPrivate(main, "DisplayAlertsByTrigger", 0, False, True)
+            Assert.NotEqual(0, main.uxGridAlerts.Rows.Count)
+            Assert.Equal(0, main.uxGridArchiveAlerts.Rows.Count)
+            Assert.False(main.uxUnArchive.Enabled)
+
+            ' A removed trigger's alerts stay out.
+            main.GetType().GetField("_triggerIdsToSkip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, "0,22")
+            CallPrivate(main, "DisplayAlertsByTrigger", 22, True, True)
+            Assert.Equal(0, main.uxGridAlerts.Rows.Count)
+            Assert.Equal("No active alerts.", main.uxCaptionActiveAlerts.Text)
+            Assert.False(main.uxAddToArchive.Enabled)
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
+    Sub ClickingASourceShowsItsTriggersAndTheFirstTriggersAlerts()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            ClickSource11(main)
+            Assert.Equal(New List(Of String) From {"21", "22"}, Bound(main.uxGridTriggers, "OrderDetails_SalesPeriod_Sources_TriggerId"))
+            Assert.All(Bound(main.uxGridAlerts, "lnk_OrderDetails_SalesPeriod_Sources_TriggerId"), Sub(id) Assert.Equal("21", id))
+            CallPrivate(main, "uxGridTriggers_CellClick", main.uxGridTriggers, New DataGridViewCellEventArgs(0, 1))
+            Assert.StartsWith("Trigger Name", main.uxInformation.Text)
+            Assert.Equal(New List(Of String) From {"22"}, Bound(main.uxGridAlerts, "lnk_OrderDetails_SalesPeriod_Sources_TriggerId").Distinct().ToList())
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
+    Sub ArchiveAndDeleteActOnTheTickedAlertsHereAndAtTheService()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            Dim archived As Integer = PushAlert(main, "ArchiveCo")(0)
+            Dim deleted As Integer = PushAlert(main, "DeleteCo")(0)
+            ClickSource11(main)
+            main.TabControl1.SelectedIndex = 1
+            main.TabControl3.SelectedIndex = 1
+            Tick(main.uxGridAlerts, "SelectAlerts", archived)
+            main.uxAddToArchive.PerformClick()
+            Assert.DoesNotContain(archived.ToString(), Bound(main.uxGridAlerts, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId"))
+            Assert.Contains(archived.ToString(), Bound(main.uxGridArchiveAlerts, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId"))
+
+            Answer(DialogResult.Yes)
+            Tick(main.uxGridAlerts, "SelectAlerts", deleted)
+            main.uxDeleteAlerts.PerformClick()
+            Assert.Equal("Are you sure you want to delete selected alerts?", Answered.Single())
+            Assert.DoesNotContain(deleted.ToString(), Bound(main.uxGridAlerts, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId"))
+            Assert.Equal(2, Alerts(main).Rows.Find(deleted)("lnk_AlertStatusId"))
+
+            Using service As New SalesPeriodWebService
+                Dim atService As DataTable = service.GetData(DataType.All, 1001, 2, 0, 0, True, 0, 0, True, 0, 0, True).Tables("Alerts")
+                Assert.Equal(4, atService.Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & archived)(0)("lnk_AlertStatusId"))
+                Assert.Empty(atService.Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & deleted))
+            End Using
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
+    Sub SelectAllTicksAndClearsEveryAlert()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            CallPrivate(main, "DisplayAlertsByTrigger", 22, True, True)
+            main.uxSelectAllAlerts.Checked = True
+            Assert.All(main.uxGridAlerts.Rows.Cast(Of DataGridViewRow)(), Sub(row) Assert.True(CBool(row.Cells("SelectAlerts").Value)))
+            main.uxSelectAllAlerts.Checked = False
+            Assert.All(main.uxGridAlerts.Rows.Cast(Of DataGridViewRow)(), Sub(row) Assert.False(CBool(row.Cells("SelectAlerts").Value)))
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
+    Sub APushedAlertIsMergedAndAnswered()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            Dim log As String = Environment.GetEnvironmentVariable("SALESPERIOD_STANDIN_LOG")
+            Dim replies As Integer = Answers(log)
+            Dim alert As DataRow = PushAlert(main, "PushCo")
+            Assert.Equal(1, alert("lnk_AlertStateId"))
+            Assert.True(main.uxTree.Nodes("HeadNode").Nodes("11").Nodes("1121").NodeFont.Bold)
+            Assert.True(Pump(Function() Answers(log) = replies + 1))
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    Private Shared Function Answers(ByVal log As String) As Integer
+        Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd().Split(vbLf).Count(Function(line) line.EndsWith("says [New Data Received]"))
+        End Using
+    End Function
+
+    <Fact>
+    Sub ARemovedSourceLeavesTheTreeAndTheGrids()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            Standin("source 13 2")
+            Assert.True(Pump(Function() main.uxTree.Nodes("HeadNode").Nodes("13") Is Nothing))
+            Assert.DoesNotContain("13", Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId"))
+        Finally
+            SignOut(login)
+            Standin("source 13 1")
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,83 @@
+Imports Microsoft.Win32
+
+Public Class FormsTests
+
+    <Fact>
+    Sub NoToTheExitQuestionKeepsTheProgramOpen()
+        Dim login As LoginForm = SignIn()
+        Answer(DialogResult.No)
+        Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        CallPrivate(login.mainForm, "MainForm_FormClosing", login.mainForm, closing)
+        Assert.Equal("SalesPeriod", Answered.Single())
+        Assert.True(closing.Cancel)
+        SignOut(login)
+    End Sub
+
+    <Fact>
+    Sub SettingsOkSavesAndCancelDrops()
+        Dim settings As SalesPeriod.My.MySettings = SalesPeriod.My.MySettings.Default
+        Dim dialog As New Settings
+        dialog.Show()
+        dialog.uxAskOnExit.Checked = False
+        dialog.uxCancel.PerformClick()
+        Assert.True(settings.AskOnExit)
+
+        dialog = New Settings
+        dialog.Show()
+        dialog.uxAskOnExit.Checked = False
+        dialog.uxAutoStart.Checked = True
+        dialog.uxEnableSOCKSProxy.Checked = True
+        dialog.uxSocks5.Checked = True
+        dialog.uxServerName.Text = "127.0.0.1"
+        dialog.uxOK.PerformClick()
+        Try
+            settings.Reload()
+            Assert.False(settings.AskOnExit)
+            Assert.True(settings.EnableSOCKSProxy)
+            Assert.Equal(5, settings.ProxySocksVersion)
+            Assert.Equal("127.0.0.1", settings.ProxyServerName)
+            Assert.NotNull(Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("SalesPeriod"))
+        Finally
+            dialog = New Settings
+            dialog.Show()
+            dialog.uxAskOnExit.Checked = True
+            dialog.uxAutoStart.Checked = False
+            dialog.uxEnableSOCKSProxy.Checked = False
+            dialog.uxOK.PerformClick()
+        End Try
+        Assert.Null(Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("SalesPeriod"))
+    End Sub
+
+    <Fact>
+    Sub TheNotifierSlidesInStaysAndSlidesOutOverTheGivenTimes()
+        Dim notifier As New TaskBarNotifier
+        notifier.SetBackgroundBitmap(SalesPeriod.My.Resources.Skin1, Color.FromArgb(255, 0, 255))
+        notifier.SetCloseBitmap(SalesPeriod.My.Resources.close, Color.FromArgb(255, 0, 255), New Point(244, 4))
+        Dim started As Date = Date.Now
+        notifier.Show("title", "text", 300, 600, 300)
+        Assert.Equal(TaskBarNotifier.TaskbarStates.Appearing, notifier.TaskbarState)
+        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Visible))
+        Dim shown As Double = (Date.Now - started).TotalMilliseconds
+        Assert.Equal(notifier.Size, SalesPeriod.My.Resources.Skin1.Size)
+        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Disappearing))
+        Dim stayed As Double = (Date.Now - started).TotalMilliseconds
+        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Hidden))
+        Dim hidden As Double = (Date.Now - started).TotalMilliseconds
+        Assert.InRange(shown, 250, 800)
+        Assert.InRange(stayed, 850, 1700)
+        Assert.InRange(hidden, 1150, 2500)
+        Assert.False(notifier.Visible)
+    End Sub
+
+    <Fact>
+    Sub AccountInfoShowsTheSignedInCustomer()
+        Dim login As LoginForm = SignIn()
+        Dim info As New AccountsInfo
+        info.Show(login.mainForm)
+        Assert.Equal("Harborview Outfitters Inc.", info.uxCustomerName.Text)
+        Assert.Equal("Dana R Whitfield", info.uxName.Text)
+        info.Close()
+        SignOut(login)
+    End Sub
+
+End Class
