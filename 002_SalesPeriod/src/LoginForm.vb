@@ -68,6 +68,8 @@ Public Class LoginForm
         mainForm.uxUserInfo.Text = "User signed in: " & uxUserName.Text.Trim()
         uxPassword.Text = String.Empty
         mainForm.isSignedIn = True
+        ' The connection check keeps the channel open from now on, not only after the first push.
+        mainForm.TimerChechTCPConnection.Enabled = True
         ' LastWindowPosition holds 0 for a normal window and 2 for a maximized one, as
         ' MainForm_Resize saves it.
         mainForm.Size = New Size(My.Settings.ApplicationWidth, My.Settings.ApplicationHeight)

@@ -3,32 +3,6 @@ Imports SalesPeriod.com.zalvovan.secure
 
 Public Class AlertTests
 
-    Private Shared Function Alerts(ByVal main As MainForm) As DataTable
-        Return CType(Field(main, "_mainDataSet"), DataSet).Tables("Alerts")
-    End Function
-
-    Private Shared Function Bound(ByVal grid As DataGridView, ByVal column As String) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, DataRowView)(column).ToString()).ToList()
-    End Function
-
-    ''' <summary>Has the stand-in add an alert to trigger 21 and waits until the program merged it.</summary>
-    Private Shared Function PushAlert(ByVal main As MainForm, ByVal company As String) As DataRow
-        Standin("alert 21 " & company & " Doe Jane")
-        Assert.True(Pump(Function() Alerts(main).Select("Alert_CompanyName = '" & company & "'").Length = 1))
-        Return Alerts(main).Select("Alert_CompanyName = '" & company & "'")(0)
-    End Function
-
-    ''' <summary>Shows source 11's triggers (21 and 22) and trigger 21's alerts, as a click on its row does.</summary>
-    Private Shared Sub ClickSource11(ByVal main As MainForm)
-        Dim index As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("11")
-        CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, index))
-    End Sub
-
-    Private Shared Sub Tick(ByVal grid As DataGridView, ByVal column As String, ByVal alertId As Object)
-        Dim index As Integer = Bound(grid, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId").IndexOf(alertId.ToString())
-        grid.Rows(index).Cells(column).Value = True
-    End Sub
-
     <Fact>
     Sub DisplayAlertsByTriggerShowsItsActiveAndArchivedAlertsNewestFirst()
         Dim login As LoginForm = SignIn()

@@ -2,6 +2,7 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
+Imports SalesPeriod.com.zalvovan.secure
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -94,5 +95,31 @@ Module Harness
     Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).GetValue(target)
     End Function
+
+    Function Alerts(ByVal main As MainForm) As DataTable
+        Return CType(Field(main, "_mainDataSet"), DataSet).Tables("Alerts")
+    End Function
+
+    Function Bound(ByVal grid As DataGridView, ByVal column As String) As List(Of String)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, DataRowView)(column).ToString()).ToList()
+    End Function
+
+    ''' <summary>Has the stand-in add an alert to the trigger and waits until the program merged it.</summary>
+    Function PushAlert(ByVal main As MainForm, ByVal company As String, Optional ByVal trigger As Integer = 21) As DataRow
+        Standin("alert " & trigger & " " & company & " Doe Jane")
+        Assert.True(Pump(Function() Alerts(main).Select("Alert_CompanyName = '" & company & "'").Length = 1))
+        Return Alerts(main).Select("Alert_CompanyName = '" & company & "'")(0)
+    End Function
+
+    ''' <summary>Shows source 11's triggers (21 and 22) and trigger 21's alerts, as a click on its row does.</summary>
+    Sub ClickSource11(ByVal main As MainForm)
+        Dim index As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("11")
+        CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, index))
+    End Sub
+
+    Sub Tick(ByVal grid As DataGridView, ByVal column As String, ByVal alertId As Object)
+        Dim index As Integer = Bound(grid, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId").IndexOf(alertId.ToString())
+        grid.Rows(index).Cells(column).Value = True
+    End Sub
 
 End Module
