@@ -42,8 +42,7 @@ Public Class Settings
         My.Settings.ProxyUserName = uxUserName.Text
         My.Settings.ProxyPassword = uxPassword.Text
         ' The current user's Run value starts the program at sign-in; CreateSubKey also opens the
-        ' key when it exists, and creates it where it does not (as in a fresh Mono registry). It is
-        ' written before Save, as Mono returns a setting not read before Save as empty after it.
+        ' key when it exists, and creates it where it does not (as in a fresh Mono registry).
         Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(runKey)
             If uxAutoStart.Checked Then
                 key.SetValue(My.Settings.ApplicationTitle, """" & Application.ExecutablePath & """")
