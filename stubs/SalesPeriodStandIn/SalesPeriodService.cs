@@ -178,23 +178,30 @@ public sealed class Store
         (idString ?? "").Split(',', StringSplitOptions.RemoveEmptyEntries | StringSplitOptions.TrimEntries)
             .Select(s => int.TryParse(s, out var i) ? i : -1).Where(i => i >= 0);
 
+    /// <summary>Applies a change to each alert found, gives it a new stamp, and returns the ids changed.</summary>
+    List<int> ChangeAlerts(IEnumerable<int> ids, Action<DataRow> change)
+    {
+        var done = new List<int>();
+        foreach (var id in ids)
+        {
+            var r = Find("Alerts", AlertId, id);
+            if (r == null) continue;
+            change(r);
+            r[Stamp] = ++_lastStamp;
+            done.Add(id);
+        }
+        return done;
+    }
+
     /// <summary>Sets the status of each alert; like the client, it also marks them read.</summary>
     public List<int> UpdateAlertStatus(int status, string idString)
     {
         lock (_gate)
-        {
-            var done = new List<int>();
-            foreach (var id in Ids(idString))
+            return ChangeAlerts(Ids(idString), r =>
             {
-                var r = Find("Alerts", AlertId, id);
-                if (r == null) continue;
                 r["lnk_AlertStatusId"] = status;
                 r["lnk_AlertStateId"] = r["Status"] = 2;
-                r[Stamp] = ++_lastStamp;
-                done.Add(id);
-            }
-            return done;
-        }
+            });
     }
 
     public List<int> UpdateAlertState(int alertId, string idString, int state)
@@ -203,16 +210,7 @@ public sealed class Store
         {
             var ids = Ids(idString).ToList();
             if (ids.Count == 0) ids.Add(alertId);
-            var done = new List<int>();
-            foreach (var id in ids)
-            {
-                var r = Find("Alerts", AlertId, id);
-                if (r == null) continue;
-                r["lnk_AlertStateId"] = r["Status"] = state;
-                r[Stamp] = ++_lastStamp;
-                done.Add(id);
-            }
-            return done;
+            return ChangeAlerts(ids, r => r["lnk_AlertStateId"] = r["Status"] = state);
         }
     }
 
