@@ -1,5 +1,4 @@
 Imports System.IO
-Imports SalesPeriod.com.zalvovan.secure
 
 Public Class AlertTests
 
@@ -74,11 +73,8 @@ Public Class AlertTests
             Assert.DoesNotContain(deleted.ToString(), Bound(main.uxGridAlerts, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId"))
             Assert.Equal(2, Alerts(main).Rows.Find(deleted)("lnk_AlertStatusId"))
 
-            Using service As New SalesPeriodWebService
-                Dim atService As DataTable = service.GetData(DataType.All, 1001, 2, 0, 0, True, 0, 0, True, 0, 0, True).Tables("Alerts")
-                Assert.Equal(4, atService.Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & archived)(0)("lnk_AlertStatusId"))
-                Assert.Empty(atService.Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & deleted))
-            End Using
+            Assert.Equal(4, AtService(archived)("lnk_AlertStatusId"))
+            Assert.Null(AtService(deleted))
         Finally
             SignOut(login)
         End Try

@@ -1,15 +1,8 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports SalesPeriod.com.zalvovan.secure
 
 Public Class HandlerTests
-
-    Private Shared Function AtService(ByVal alertId As Integer) As DataRow
-        Using service As New SalesPeriodWebService
-            Return service.GetData(DataType.All, 1001, 2, 0, 0, True, 0, 0, True, 0, 0, True).Tables("Alerts").Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & alertId)(0)
-        End Using
-    End Function
 
     <Fact>
     Sub MarkReadAndUnreadChangeTheTickedAlertsStateAndTheBoldFonts()

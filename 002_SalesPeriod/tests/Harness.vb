@@ -122,4 +122,11 @@ Module Harness
         grid.Rows(index).Cells(column).Value = True
     End Sub
 
+    ''' <summary>The alert's row as the stand-in web service now has it, or Nothing when it is deleted.</summary>
+    Function AtService(ByVal alertId As Integer) As DataRow
+        Using service As New SalesPeriodWebService
+            Return service.GetData(DataType.All, 1001, 2, 0, 0, True, 0, 0, True, 0, 0, True).Tables("Alerts").Select("OrderDetails_SalesPeriod_Sources_Triggers_AlertId = " & alertId).FirstOrDefault()
+        End Using
+    End Function
+
 End Module
