@@ -48,6 +48,38 @@ Public Class FormsTests
         Assert.Null(Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("SalesPeriod"))
     End Sub
 
+    ''' <summary>
+    ''' Mono reads and writes the user settings against the .config of the process's entry
+    ''' assembly, so the program is started in an application domain of its own, as mono starts
+    ''' it; once it waits for input, the Settings dialog is changed and saved there, and the
+    ''' settings are loaded again from the files.
+    ''' </summary>
+    <Fact>
+    Sub SettingsSavedWithOkAreThereAtTheNextStart()
+        Dim started As AppDomain = AppDomain.CreateDomain("SalesPeriod", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        started.DoCallBack(AddressOf OnceStarted)
+        started.ExecuteAssembly(GetType(LoginForm).Assembly.Location)
+        Assert.Equal("False 127.0.0.1 SalesPeriod", started.GetData("settings"))
+    End Sub
+
+    Private Shared Sub OnceStarted()
+        AddHandler Application.Idle, AddressOf SaveAndLoadSettings
+    End Sub
+
+    Private Shared Sub SaveAndLoadSettings(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf SaveAndLoadSettings
+        Dim dialog As New Settings
+        dialog.Show()
+        dialog.uxAskOnExit.Checked = False
+        dialog.uxServerName.Text = "127.0.0.1"
+        dialog.uxOK.PerformClick()
+        With SalesPeriod.My.MySettings.Default
+            .Reload()
+            AppDomain.CurrentDomain.SetData("settings", .AskOnExit & " " & .ProxyServerName & " " & .ApplicationTitle)
+        End With
+        Application.Exit()
+    End Sub
+
     <Fact>
     Sub TheNotifierSlidesInStaysAndSlidesOutOverTheGivenTimes()
         Dim notifier As New TaskBarNotifier

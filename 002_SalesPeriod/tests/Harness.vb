@@ -60,7 +60,8 @@ Module Harness
 
     Private Sub answerTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerTimer.Tick
         For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If form.Modal Then
+            ' A dialog that was answered may still be open at the next tick; it is answered once.
+            If form.Modal AndAlso form.DialogResult = DialogResult.None Then
                 Dim message As FieldInfo = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Answered.Add(If(message Is Nothing, form.Text, CStr(message.GetValue(form))))
                 form.DialogResult = answerResult
