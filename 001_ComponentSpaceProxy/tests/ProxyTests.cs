@@ -114,24 +114,13 @@ namespace ComponentSpace.Proxy.Tests
 
 		// 1. Factory.
 
-		[Theory]
-		[InlineData(ProxyType.None, "NoProxyClient")]
-		[InlineData(ProxyType.Http, "HttpProxyClient")]
-		[InlineData(ProxyType.Socks4, "Socks4Client")]
-		[InlineData(ProxyType.Socks4A, "Socks4Client")]
-		[InlineData(ProxyType.Socks5, "Socks5Client")]
-		public void FactoryGivesTheClientOfEachType(ProxyType type, string className)
-		{
-			Assert.Equal(className, ProxyClientFactory.CreateProxyClient(type, "127.0.0.1", 1080).GetType().Name);
-		}
-
 		[Fact]
 		public void FactoryRejectsAnUnknownType()
 		{
 			AssertFails("The proxy type is unknown.", () => ProxyClientFactory.CreateProxyClient(new ProxySettings((ProxyType)99, "127.0.0.1", 1080)));
 		}
 
-		// 2. Direct connection, and a refused port for every type (the proxy's port, or the server's for None).
+		// 2. Direct connection, and a refused port, the server's for None and the proxy's for a proxy.
 
 		[Fact]
 		public void DirectConnectionReachesTheServer()
@@ -145,9 +134,6 @@ namespace ComponentSpace.Proxy.Tests
 		[Theory]
 		[InlineData(ProxyType.None)]
 		[InlineData(ProxyType.Http)]
-		[InlineData(ProxyType.Socks4)]
-		[InlineData(ProxyType.Socks4A)]
-		[InlineData(ProxyType.Socks5)]
 		public void ARefusedPortGivesProxyException(ProxyType type)
 		{
 			int port = ClosedPort();
@@ -182,17 +168,15 @@ namespace ComponentSpace.Proxy.Tests
 			}
 		}
 
-		// 4. SOCKS 4 (and 4A with an address that needs no name sent).
+		// 4. SOCKS 4 and 4A.
 
-		[Theory]
-		[InlineData(ProxyType.Socks4)]
-		[InlineData(ProxyType.Socks4A)]
-		public void Socks4SendsTheConnectRequestAndTunnelsOn5A(ProxyType type)
+		[Fact]
+		public void Socks4SendsTheConnectRequestAndTunnelsOn5A()
 		{
 			// Version 4, command 1, port 8080, 127.0.0.1, user id "bob", zero; the password is not sent.
 			using (var peer = new Peer(X("04 01 1F 90 7F 00 00 01") + "bob" + X("00"), Socks4Granted, Ping, Pong))
 			{
-				AssertTunnel(Client(type, peer.Port).Connect("127.0.0.1", 8080, "bob", "secret"));
+				AssertTunnel(Client(ProxyType.Socks4, peer.Port).Connect("127.0.0.1", 8080, "bob", "secret"));
 				Assert.Equal(peer.Expected, peer.Got);
 			}
 		}

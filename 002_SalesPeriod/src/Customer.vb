@@ -3,18 +3,18 @@
 ''' SalesPeriodId is the key that every other service call and the alert channel use.
 ''' </summary>
 Public Class Customer
-    Public Property SalesPeriodId As Integer
-    Public Property CustomerName As String
-    Public Property FirstName As String
-    Public Property MiddleInitial As String
-    Public Property LastName As String
-    Public Property Address As String
-    Public Property Address2 As String
-    Public Property City As String
-    Public Property State As String
-    Public Property PostalCode As String
-    Public Property Country As String
-    Public Property Telephone As String
-    Public Property FaxNumber As String
-    Public Property Email As String
+    Public SalesPeriodId As Integer
+    Public CustomerName As String
+    Public FirstName As String
+    Public MiddleInitial As String
+    Public LastName As String
+    Public Address As String
+    Public Address2 As String
+    Public City As String
+    Public State As String
+    Public PostalCode As String
+    Public Country As String
+    Public Telephone As String
+    Public FaxNumber As String
+    Public Email As String
 End Class

@@ -89,7 +89,11 @@ Public Class LoginForm
         If RegistryProxyValues.enableHTTPProxy Then
             channelProxy = ProxyType.Http
         ElseIf RegistryProxyValues.enableSocksProxy Then
-            channelProxy = If(My.Settings.ProxySocksVersion = 5, ProxyType.Socks5, ProxyType.Socks4)
+            If My.Settings.ProxySocksVersion = 5 Then
+                channelProxy = ProxyType.Socks5
+            Else
+                channelProxy = ProxyType.Socks4
+            End If
         End If
         If channelProxy <> ProxyType.None AndAlso RegistryProxyValues.proxyAuthentication Then
             userName = RegistryProxyValues.proxyUserName

@@ -686,7 +686,11 @@ Partial Public Class MainForm
     Private Sub uxGridAlerts_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles uxGridAlerts.CellClick, uxGridArchiveAlerts.CellClick
         If e.RowIndex = -1 Then Exit Sub
         Dim grid As DataGridView = CType(sender, DataGridView)
-        UpdateBottomPaneInformation(If(grid Is uxGridAlerts, Type.Alerts, Type.ArchiveAlerts), e.RowIndex)
+        Dim gridType As Type = Type.Alerts
+        If grid Is uxGridArchiveAlerts Then
+            gridType = Type.ArchiveAlerts
+        End If
+        UpdateBottomPaneInformation(gridType, e.RowIndex)
         If TypeOf grid.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
             Me.BeginInvoke(New Action(Of DataGridViewCell)(AddressOf AlertTickClicked), grid.Rows(e.RowIndex).Cells(e.ColumnIndex))
         End If
@@ -697,7 +701,10 @@ Partial Public Class MainForm
     ''' the Select All handlers from clearing the other rows.
     ''' </summary>
     Private Sub AlertTickClicked(ByVal tick As DataGridViewCell)
-        Dim selectAll As CheckBox = If(tick.DataGridView Is uxGridAlerts, uxSelectAllAlerts, uxSelectAllArchiveAlerts)
+        Dim selectAll As CheckBox = uxSelectAllAlerts
+        If tick.DataGridView Is uxGridArchiveAlerts Then
+            selectAll = uxSelectAllArchiveAlerts
+        End If
         If selectAll.Checked AndAlso Not CBool(tick.EditedFormattedValue) Then
             _AlertUnselected = True
             selectAll.Checked = False
@@ -711,9 +718,16 @@ Partial Public Class MainForm
     Private Sub uxGridAlerts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles uxGridAlerts.KeyDown, uxGridArchiveAlerts.KeyDown
         Dim grid As DataGridView = CType(sender, DataGridView)
         If grid.CurrentRow Is Nothing Or (e.KeyCode <> Keys.Up And e.KeyCode <> Keys.Down) Then Exit Sub
-        Dim rowIndex As Integer = grid.CurrentRow.Index + If(e.KeyCode = Keys.Down, 1, -1)
+        Dim rowIndex As Integer = grid.CurrentRow.Index - 1
+        If e.KeyCode = Keys.Down Then
+            rowIndex = grid.CurrentRow.Index + 1
+        End If
+        Dim gridType As Type = Type.Alerts
+        If grid Is uxGridArchiveAlerts Then
+            gridType = Type.ArchiveAlerts
+        End If
         If rowIndex >= 0 AndAlso rowIndex < grid.Rows.Count Then
-            UpdateBottomPaneInformation(If(grid Is uxGridAlerts, Type.Alerts, Type.ArchiveAlerts), rowIndex)
+            UpdateBottomPaneInformation(gridType, rowIndex)
         End If
     End Sub
 
@@ -729,6 +743,7 @@ Partial Public Class MainForm
         Dim sourceId As String = ""
         Dim newAlerts As String
         Dim sourceNode As TreeNode
+        Dim displayedAlertsView As DataView
 
         ' The grid shows the alerts of one trigger, so all ticked rows share a trigger and source.
         For Each row As DataGridViewRow In uxGridAlerts.Rows
@@ -756,10 +771,28 @@ Partial Public Class MainForm
 
             newAlerts = "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" & _triggerIdsToSkip & ") and SourceId not in (" & _sourceIdsToSkip & ")"
             sourceNode = uxTree.Nodes("HeadNode").Nodes(sourceId)
-            sourceNode.Nodes(sourceId & triggerId).NodeFont = New Font(Me.Font, If(New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and lnk_OrderDetails_SalesPeriod_Sources_TriggerId = " & triggerId, vbNullString, DataViewRowState.CurrentRows).Count > 0, FontStyle.Bold, FontStyle.Regular))
-            sourceNode.NodeFont = New Font(Me.Font, If(New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and SourceId = " & sourceId, vbNullString, DataViewRowState.CurrentRows).Count > 0, FontStyle.Bold, FontStyle.Regular))
-            _hasNewAlerts = New DataView(_mainDataSet.Tables("Alerts"), newAlerts, vbNullString, DataViewRowState.CurrentRows).Count > 0
-            Me.NotifyIcon1.Icon = If(_hasNewAlerts, My.Resources.RunningALERT_16x16, My.Resources.RunningNOAlert_16x16)
+
+            displayedAlertsView = New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and lnk_OrderDetails_SalesPeriod_Sources_TriggerId = " & triggerId, vbNullString, DataViewRowState.CurrentRows)
+            If displayedAlertsView.Count > 0 Then
+                sourceNode.Nodes(sourceId & triggerId).NodeFont = New Font(Me.Font, FontStyle.Bold)
+            Else
+                sourceNode.Nodes(sourceId & triggerId).NodeFont = New Font(Me.Font, FontStyle.Regular)
+            End If
+
+            displayedAlertsView = New DataView(_mainDataSet.Tables("Alerts"), newAlerts & " and SourceId = " & sourceId, vbNullString, DataViewRowState.CurrentRows)
+            If displayedAlertsView.Count > 0 Then
+                sourceNode.NodeFont = New Font(Me.Font, FontStyle.Bold)
+            Else
+                sourceNode.NodeFont = New Font(Me.Font, FontStyle.Regular)
+            End If
+
+            displayedAlertsView = New DataView(_mainDataSet.Tables("Alerts"), newAlerts, vbNullString, DataViewRowState.CurrentRows)
+            _hasNewAlerts = displayedAlertsView.Count > 0
+            If _hasNewAlerts Then
+                Me.NotifyIcon1.Icon = My.Resources.RunningALERT_16x16
+            Else
+                Me.NotifyIcon1.Icon = My.Resources.RunningNOAlert_16x16
+            End If
 
         Catch ex As Exception
             MsgBox("Unable to update alerts. Please try again.", MsgBoxStyle.OkCancel, My.Settings.ApplicationTitle)
@@ -778,7 +811,11 @@ Partial Public Class MainForm
             dialog.Filter = "CSV files (*.csv)|*.csv"
             dialog.DefaultExt = "csv"
             If dialog.ShowDialog(Me) = DialogResult.OK Then
-                ExportToCsv(If(sender Is uxExportToCsvActiveAlerts, uxGridAlerts, uxGridArchiveAlerts), dialog.FileName)
+                If sender Is uxExportToCsvActiveAlerts Then
+                    ExportToCsv(uxGridAlerts, dialog.FileName)
+                Else
+                    ExportToCsv(uxGridArchiveAlerts, dialog.FileName)
+                End If
             End If
         End Using
     End Sub

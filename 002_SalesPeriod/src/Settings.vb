@@ -35,7 +35,11 @@ Public Class Settings
         My.Settings.AutoStartWithWindows = uxAutoStart.Checked
         My.Settings.EnableHTTPProxy = uxEnableHTTPProxy.Checked
         My.Settings.EnableSOCKSProxy = uxEnableSOCKSProxy.Checked
-        My.Settings.ProxySocksVersion = If(uxSocks5.Checked, 5, 4)
+        If uxSocks5.Checked Then
+            My.Settings.ProxySocksVersion = 5
+        Else
+            My.Settings.ProxySocksVersion = 4
+        End If
         My.Settings.ProxyServerName = uxServerName.Text
         My.Settings.ProxyPortNumber = CInt(uxPortNumber.Value)
         My.Settings.ProxyAuthentication = uxProxyAuthentication.Checked

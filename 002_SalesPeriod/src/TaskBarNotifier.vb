@@ -16,19 +16,19 @@ Public Class TaskBarNotifier
     Public Event TextClick As EventHandler
     Public Event FormDoubleClick As EventHandler
 
-    Public Property TitleRectangle As Rectangle
-    Public Property TextRectangle As Rectangle
-    Public Property NormalContentFont As Font = Control.DefaultFont
-    Public Property HoverContentFont As Font = Control.DefaultFont
-    Public Property CloseButtonClickEnabled As Boolean
+    Public TitleRectangle As Rectangle
+    Public TextRectangle As Rectangle
+    Public NormalContentFont As Font = Control.DefaultFont
+    Public HoverContentFont As Font = Control.DefaultFont
+    Public CloseButtonClickEnabled As Boolean
     ''' <summary>
     ''' A click on the title raises TextClick as well; there is no separate title event.
     ''' </summary>
-    Public Property TitleClickEnabled As Boolean
-    Public Property TextClickEnabled As Boolean
-    Public Property DrawTextFocusRect As Boolean
-    Public Property KeepVisibleOnMouseOver As Boolean
-    Public Property ReShowOnMouseOver As Boolean
+    Public TitleClickEnabled As Boolean
+    Public TextClickEnabled As Boolean
+    Public DrawTextFocusRect As Boolean
+    Public KeepVisibleOnMouseOver As Boolean
+    Public ReShowOnMouseOver As Boolean
 
     Private _state As TaskbarStates = TaskbarStates.Hidden
     Private _background As Bitmap
@@ -43,7 +43,7 @@ Public Class TaskBarNotifier
     ''' time elapsed, so late or skipped ticks do not stretch the slide.
     ''' </summary>
     Private _phaseStart As Integer
-    Private WithEvents _timer As New System.Windows.Forms.Timer With {.Interval = 10}
+    Private WithEvents _timer As New System.Windows.Forms.Timer
 
     Public Sub New()
         FormBorderStyle = FormBorderStyle.None
@@ -51,13 +51,8 @@ Public Class TaskBarNotifier
         TopMost = True
         StartPosition = FormStartPosition.Manual
         DoubleBuffered = True
+        _timer.Interval = 10
     End Sub
-
-    Public ReadOnly Property TaskbarState As TaskbarStates
-        Get
-            Return _state
-        End Get
-    End Property
 
     ''' <summary>
     ''' The pop-up is shown without taking the focus from the window the user is working in.
@@ -99,15 +94,17 @@ Public Class TaskBarNotifier
         If _state = TaskbarStates.Visible Then
             _phaseStart = Environment.TickCount
         Else
-            Dim shown As Integer = If(_state = TaskbarStates.Hidden, 0, Height)
-            _phaseStart = Environment.TickCount - timeToShow * shown \ _background.Height
             If _state = TaskbarStates.Hidden Then
+                _phaseStart = Environment.TickCount
                 SetHeight(0)
                 ' Mono's Form.Show focuses the form whatever ShowWithoutActivation says, unless the
                 ' form cannot take the focus, as while it is disabled.
                 Enabled = False
                 MyBase.Show()
                 Enabled = True
+            Else
+                ' The slide in starts from the current height, as if it had been sliding in so far.
+                _phaseStart = Environment.TickCount - timeToShow * Height \ _background.Height
             End If
             _state = TaskbarStates.Appearing
         End If
@@ -176,9 +173,16 @@ Public Class TaskBarNotifier
         With e.Graphics
             .DrawImage(_background, 0, 0, _background.Width, _background.Height)
             .DrawImage(_closeBitmap, _closeLocation.X, _closeLocation.Y, _closeBitmap.Width, _closeBitmap.Height)
-            Using brush As New SolidBrush(ForeColor), format As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisWord}
+            Using brush As New SolidBrush(ForeColor), format As New StringFormat
+                format.Alignment = StringAlignment.Center
+                format.LineAlignment = StringAlignment.Center
+                format.Trimming = StringTrimming.EllipsisWord
                 .DrawString(_title, Font, brush, TitleRectangle, format)
-                .DrawString(_text, If(_textHover, HoverContentFont, NormalContentFont), brush, TextRectangle, format)
+                If _textHover Then
+                    .DrawString(_text, HoverContentFont, brush, TextRectangle, format)
+                Else
+                    .DrawString(_text, NormalContentFont, brush, TextRectangle, format)
+                End If
             End Using
         End With
         If _textHover AndAlso DrawTextFocusRect Then ControlPaint.DrawFocusRectangle(e.Graphics, TextRectangle)

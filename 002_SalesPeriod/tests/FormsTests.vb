@@ -87,18 +87,19 @@ Public Class FormsTests
         notifier.SetCloseBitmap(SalesPeriod.My.Resources.close, Color.FromArgb(255, 0, 255), New Point(244, 4))
         Dim started As Date = Date.Now
         notifier.Show("title", "text", 300, 600, 300)
-        Assert.Equal(TaskBarNotifier.TaskbarStates.Appearing, notifier.TaskbarState)
-        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Visible))
+        ' It rises to the background's full height, stays, and sinks until it is hidden.
+        Dim full As Integer = SalesPeriod.My.Resources.Skin1.Height
+        Assert.True(notifier.Visible)
+        Assert.True(Pump(Function() notifier.Height = full))
         Dim shown As Double = (Date.Now - started).TotalMilliseconds
         Assert.Equal(notifier.Size, SalesPeriod.My.Resources.Skin1.Size)
-        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Disappearing))
+        Assert.True(Pump(Function() notifier.Height < full))
         Dim stayed As Double = (Date.Now - started).TotalMilliseconds
-        Assert.True(Pump(Function() notifier.TaskbarState = TaskBarNotifier.TaskbarStates.Hidden))
+        Assert.True(Pump(Function() Not notifier.Visible))
         Dim hidden As Double = (Date.Now - started).TotalMilliseconds
         Assert.InRange(shown, 250, 800)
         Assert.InRange(stayed, 850, 1700)
         Assert.InRange(hidden, 1150, 2500)
-        Assert.False(notifier.Visible)
     End Sub
 
     <Fact>

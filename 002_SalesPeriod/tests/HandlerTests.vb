@@ -17,15 +17,18 @@ Public Class HandlerTests
             main.uxMarkRead.PerformClick()
             Assert.Equal("No alerts are selected.", Answered.Single())
 
-            Tick(main.uxGridAlerts, "SelectAlerts", alert(0))
+            ' Every alert of trigger 21 is ticked, so none of its new alerts is left after Read.
+            Dim node As TreeNode = main.uxTree.Nodes("HeadNode").Nodes("11").Nodes("1121")
+            main.uxSelectAllAlerts.Checked = True
             main.uxMarkRead.PerformClick()
             Assert.Equal(2, alert("lnk_AlertStateId"))
             Assert.Equal(2, AtService(alert(0))("lnk_AlertStateId"))
+            Assert.False(node.NodeFont.Bold)
 
             main.uxMarkUnread.PerformClick()
             Assert.Equal(1, alert("lnk_AlertStateId"))
             Assert.Equal(1, AtService(alert(0))("lnk_AlertStateId"))
-            Assert.True(main.uxTree.Nodes("HeadNode").Nodes("11").Nodes("1121").NodeFont.Bold)
+            Assert.True(node.NodeFont.Bold)
         Finally
             SignOut(login)
         End Try

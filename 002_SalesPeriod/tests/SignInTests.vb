@@ -22,12 +22,12 @@ Public Class SignInTests
     End Sub
 
     <Theory>
-    <InlineData("demo", "wrong")>
-    <InlineData("demo", "")>
-    Sub AWrongOrEmptyPasswordIsToldAndKeepsTheSignInWindow(ByVal user As String, ByVal password As String)
+    <InlineData("demo", "wrong", "The user name or password is incorrect.")>
+    <InlineData("demo", "", "Please enter your user name and password.")>
+    Sub AWrongOrEmptyPasswordIsToldAndKeepsTheSignInWindow(ByVal user As String, ByVal password As String, ByVal message As String)
         Answer(DialogResult.OK)
         Dim login As LoginForm = SignIn(user, password)
-        Assert.Single(Answered)
+        Assert.Equal(message, Answered.Single())
         Assert.True(login.Visible)
         Assert.False(login.mainForm.Visible)
         Assert.Null(login.client)

@@ -1,11 +1,7 @@
 // Stand-in for the two servers the SalesPeriod desktop client talks to and that can't be had here:
 // the SalesPeriod SOAP web service (SalesPeriodService.cs) and the alert push server (below, a TCP
 // server in the same process). Operator commands on standard input change the data and push.
-//
-// Settings (argument, else environment variable, else default):
-//   --soap-url URL        SALESPERIOD_SOAP_URL        http://127.0.0.1:8731/spapplication/SalesPeriodWebService.asmx
-//   --alert-endpoint H:P  SALESPERIOD_ALERT_ENDPOINT  127.0.0.1:8732
-//   --data FILE           SALESPERIOD_DATA            data.xml beside the program
+// It serves the addresses of the client's app.config, from data.xml beside the program.
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
@@ -23,20 +19,11 @@ public static class Program
         lock (LogGate) Console.WriteLine(line);
     }
 
-    static string Setting(string[] args, string name, string env, string fallback)
+    public static void Main()
     {
-        int i = Array.IndexOf(args, "--" + name);
-        if (i >= 0 && i + 1 < args.Length) return args[i + 1];
-        var value = Environment.GetEnvironmentVariable(env);
-        return string.IsNullOrEmpty(value) ? fallback : value;
-    }
-
-    public static void Main(string[] args)
-    {
-        var soapUrl = new Uri(Setting(args, "soap-url", "SALESPERIOD_SOAP_URL",
-            "http://127.0.0.1:8731/spapplication/SalesPeriodWebService.asmx"));
-        var alertEndpoint = IPEndPoint.Parse(Setting(args, "alert-endpoint", "SALESPERIOD_ALERT_ENDPOINT", "127.0.0.1:8732"));
-        var dataPath = Setting(args, "data", "SALESPERIOD_DATA", Path.Combine(AppContext.BaseDirectory, "data.xml"));
+        var soapUrl = new Uri("http://127.0.0.1:8731/spapplication/SalesPeriodWebService.asmx");
+        var alertEndpoint = IPEndPoint.Parse("127.0.0.1:8732");
+        var dataPath = Path.Combine(AppContext.BaseDirectory, "data.xml");
 
         var store = new Store(dataPath);
         var alerts = new AlertServer(alertEndpoint, store);
@@ -113,8 +100,7 @@ public static class Program
 /// <summary>
 /// The alert push server: clients send "[Initialized]|&lt;SalesPeriodId&gt;|" after sign-in and
 /// "[New Data Received]" after each update; it pushes "[New Alerts]|alert|trigger|source" (the
-/// customer's newest stamps) to that customer's connections. A message is a line (CRLF or LF), or
-/// whatever text is pending when the client stops sending.
+/// customer's newest stamps) to that customer's connections. A message is a line (CRLF or LF).
 /// </summary>
 public sealed class AlertServer
 {
@@ -155,29 +141,11 @@ public sealed class AlertServer
 
     async Task ReadLoop(Connection c)
     {
-        var stream = c.Tcp.GetStream();
-        var buffer = new byte[4096];
-        var pending = new StringBuilder();
+        var reader = new StreamReader(c.Tcp.GetStream(), Encoding.UTF8);
         try
         {
-            int n;
-            while ((n = await stream.ReadAsync(buffer)) > 0)
-            {
-                pending.Append(Encoding.UTF8.GetString(buffer, 0, n));
-                var text = pending.ToString();
-                int end;
-                while ((end = text.IndexOf('\n')) >= 0)
-                {
-                    Handle(c, text[..end]);
-                    text = text[(end + 1)..];
-                }
-                if (text.Length > 0 && !stream.DataAvailable)
-                {
-                    Handle(c, text);
-                    text = "";
-                }
-                pending.Clear().Append(text);
-            }
+            string line;
+            while ((line = await reader.ReadLineAsync()) != null) Handle(c, line);
         }
         catch (Exception) { /* connection dropped */ }
         finally
