@@ -11,6 +11,8 @@ dotnet build SalesPeriod.sln -c Release -nologo -v q
 
 mono "$RUNNER" 001_ComponentSpaceProxy/tests/bin/Release/net48/ComponentSpace.Proxy.Tests.dll
 
+# The client tests run in the runner's own application domain: Mono can hang when it unloads a
+# domain in which Windows Forms ran.
 # The stand-in takes its operator commands on standard input; the tests write theirs into this
 # pipe. The user settings and the registry that the tests change live in a home of their own.
 WORK=$(mktemp -d)
@@ -29,4 +31,4 @@ done
 
 mkdir "$WORK/home"
 HOME="$WORK/home" SALESPERIOD_STANDIN_COMMANDS="$WORK/commands" SALESPERIOD_STANDIN_LOG="$WORK/standin.log" MONO_IOMAP=all \
-  xvfb-run -a mono "$RUNNER" 002_SalesPeriod/tests/bin/Release/net48/SalesPeriod.Tests.dll
+  xvfb-run -a mono "$RUNNER" 002_SalesPeriod/tests/bin/Release/net48/SalesPeriod.Tests.dll -noappdomain

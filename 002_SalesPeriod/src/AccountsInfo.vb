@@ -3,7 +3,6 @@ Public Class AccountsInfo
     Private Sub AccountsInfo_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview is on, so Escape reaches the form even while the Close button has focus.
         If e.KeyCode = Keys.Escape Then
-            Me.Dispose()
             Me.Close()
         End If
     End Sub

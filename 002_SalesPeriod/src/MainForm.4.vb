@@ -957,30 +957,30 @@ Partial Public Class MainForm
 
             If alertStatus = 4 Then
 
-                ' Every refresh below uses the trigger in row 0 of uxGridTriggers; with no trigger
-                ' rows this throws and ends in the catch block.
-                Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), True, True)
+                ' Every refresh below uses the trigger whose alerts the grids show, the selected row
+                ' of uxGridTriggers; with no trigger selected this throws and ends in the catch block.
+                Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
             ElseIf alertStatus = 2 And alertsGrid.Name = "uxGridAlerts" Then
 
-                Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), True, False)
+                Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, False)
 
             End If
 
             If alertsGrid.Name = "uxGridAlerts" Then
 
-                ' When the first trigger has no remaining alerts with state 1 and status 1, its
+                ' When the shown trigger has no remaining alerts with state 1 and status 1, its
                 ' tree node gets a regular font; the same check is then made for its source node.
                 ' The trigger node key is the text of cell 1 followed by cell 0, under the source
                 ' node keyed by cell 1.
-                displayedAlertsView = New DataView(Me._mainDataSet.Tables("Alerts"), "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and lnk_orderDetails_SalesPeriod_Sources_TriggerId = " & uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString() & " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in(" & _triggerIdsToSkip & ")", vbNullString, DataViewRowState.CurrentRows)
+                displayedAlertsView = New DataView(Me._mainDataSet.Tables("Alerts"), "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and lnk_orderDetails_SalesPeriod_Sources_TriggerId = " & uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString() & " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in(" & _triggerIdsToSkip & ")", vbNullString, DataViewRowState.CurrentRows)
                 If displayedAlertsView.Count = 0 Then
-                    Me.uxTree.Nodes("HeadNode").Nodes(uxGridTriggers.Rows(0).Cells(1).Value().ToString).Nodes(uxGridTriggers.Rows(0).Cells(1).Value().ToString & uxGridTriggers.Rows(0).Cells(0).Value().ToString).NodeFont = New System.Drawing.Font(Me.Font, FontStyle.Regular)
+                    Me.uxTree.Nodes("HeadNode").Nodes(uxGridTriggers.SelectedRows(0).Cells(1).Value().ToString).Nodes(uxGridTriggers.SelectedRows(0).Cells(1).Value().ToString & uxGridTriggers.SelectedRows(0).Cells(0).Value().ToString).NodeFont = New System.Drawing.Font(Me.Font, FontStyle.Regular)
 
-                    displayedAlertsView = New DataView(Me._mainDataSet.Tables("Alerts"), "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and sourceId = " & uxGridTriggers.Rows(0).Cells("lnk_SourceId").Value().ToString() & " And SourceId not in(" & _sourceIdsToSkip & ")", vbNullString, DataViewRowState.CurrentRows)
+                    displayedAlertsView = New DataView(Me._mainDataSet.Tables("Alerts"), "lnk_AlertStateId='1' and lnk_AlertStatusId='1' and sourceId = " & uxGridTriggers.SelectedRows(0).Cells("lnk_SourceId").Value().ToString() & " And SourceId not in(" & _sourceIdsToSkip & ")", vbNullString, DataViewRowState.CurrentRows)
 
                     If displayedAlertsView.Count = 0 Then
-                        Me.uxTree.Nodes("HeadNode").Nodes(uxGridTriggers.Rows(0).Cells(1).Value().ToString).NodeFont = New System.Drawing.Font(Me.Font, FontStyle.Regular)
+                        Me.uxTree.Nodes("HeadNode").Nodes(uxGridTriggers.SelectedRows(0).Cells(1).Value().ToString).NodeFont = New System.Drawing.Font(Me.Font, FontStyle.Regular)
                     End If
 
                 End If
@@ -997,11 +997,11 @@ Partial Public Class MainForm
 
                 If alertStatus = 4 Then
 
-                    Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), True, True)
+                    Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
                 Else
 
-                    Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), True, False)
+                    Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, False)
 
                 End If
 
@@ -1017,11 +1017,11 @@ Partial Public Class MainForm
 
                 If alertStatus = 1 Then
 
-                    Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), True, True)
+                    Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
                 Else
 
-                    Me.DisplayAlertsByTrigger(uxGridTriggers.Rows(0).Cells("TriggerId").Value().ToString(), False, True)
+                    Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), False, True)
 
                 End If
 

@@ -81,6 +81,30 @@ Public Class AlertTests
     End Sub
 
     <Fact>
+    Sub ArchivingAnAlertOfTheSecondTriggerKeepsThatTriggerShown()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            ' Source 12's second trigger, 24, has one alert, 105, which is new.
+            Dim source12 As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("12")
+            CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, source12))
+            main.TabControl1.SelectedIndex = 1
+            main.TabControl3.SelectedIndex = 1
+            ' A click on the second trigger's row makes it the one selected, and shows its alerts.
+            main.uxGridTriggers.ClearSelection()
+            main.uxGridTriggers.Rows(1).Selected = True
+            CallPrivate(main, "uxGridTriggers_CellClick", main.uxGridTriggers, New DataGridViewCellEventArgs(0, 1))
+            Tick(main.uxGridAlerts, "SelectAlerts", 105)
+            main.uxAddToArchive.PerformClick()
+            Assert.Equal(New List(Of String) From {"105"}, Bound(main.uxGridArchiveAlerts, "OrderDetails_SalesPeriod_Sources_Triggers_AlertId"))
+            Assert.Equal(0, main.uxGridAlerts.Rows.Count)
+            Assert.False(main.uxTree.Nodes("HeadNode").Nodes("12").Nodes("1224").NodeFont.Bold)
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
     Sub SelectAllTicksAndClearsEveryAlert()
         Dim login As LoginForm = SignIn()
         Dim main As MainForm = login.mainForm

@@ -56,9 +56,13 @@ Public Class FormsTests
     ''' </summary>
     <Fact>
     Sub SettingsSavedWithOkAreThereAtTheNextStart()
-        Dim started As AppDomain = AppDomain.CreateDomain("SalesPeriod", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim program As String = GetType(LoginForm).Assembly.Location
+        Dim setup As New AppDomainSetup
+        setup.ApplicationBase = IO.Path.GetDirectoryName(program)
+        setup.ConfigurationFile = program & ".config"
+        Dim started As AppDomain = AppDomain.CreateDomain("SalesPeriod", Nothing, setup)
         started.DoCallBack(AddressOf OnceStarted)
-        started.ExecuteAssembly(GetType(LoginForm).Assembly.Location)
+        started.ExecuteAssembly(program)
         Assert.Equal("False 127.0.0.1 SalesPeriod", started.GetData("settings"))
     End Sub
 
@@ -100,6 +104,21 @@ Public Class FormsTests
         Assert.InRange(shown, 250, 800)
         Assert.InRange(stayed, 850, 1700)
         Assert.InRange(hidden, 1150, 2500)
+    End Sub
+
+    <Fact>
+    Sub EscapeClosesAccountInfoAndTheMainWindowTakesInputAgain()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            ' The key comes while the dialog runs, as the user presses it.
+            main.BeginInvoke(New MethodInvoker(Sub() CallPrivate(Application.OpenForms.OfType(Of AccountsInfo)().Single(), "OnKeyDown", New KeyEventArgs(Keys.Escape))))
+            main.AccountInfoToolStripMenuItem.PerformClick()
+            Assert.Empty(Application.OpenForms.OfType(Of AccountsInfo)())
+            Assert.True(main.Enabled)
+        Finally
+            SignOut(login)
+        End Try
     End Sub
 
     <Fact>

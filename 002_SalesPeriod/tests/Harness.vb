@@ -19,11 +19,11 @@ Module Harness
     Private answerResult As DialogResult = DialogResult.OK
 
     ''' <summary>
-    ''' Mono's settings provider reads the test runner's own .config; the stand-ins' addresses are
-    ''' copied from the test assembly's, which is the program's app.config, each time the settings
-    ''' are loaded (MainForm_Resize reloads them).
+    ''' The tests run in the runner's own application domain (build.sh), whose .config is the
+    ''' runner's; the stand-ins' addresses are copied from the test assembly's, which is the
+    ''' program's app.config, each time the settings are loaded (MainForm_Resize reloads them).
     ''' </summary>
-    Private testConfig As ClientSettingsSection = ConfigurationManager.GetSection("applicationSettings/SalesPeriod.My.MySettings")
+    Private testConfig As ClientSettingsSection = ConfigurationManager.OpenExeConfiguration(Assembly.GetExecutingAssembly().Location).GetSection("applicationSettings/SalesPeriod.My.MySettings")
 
     Sub New()
         AddHandler SalesPeriod.My.MySettings.Default.SettingsLoaded, AddressOf ApplyTestConfig
