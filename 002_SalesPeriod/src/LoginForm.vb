@@ -26,14 +26,22 @@ Public Class LoginForm
 
     Private Sub uxSignIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxSignIn.Click
         Dim userId As Guid
+        Dim message As String = Nothing
         If uxUserName.Text.Trim().Length = 0 OrElse uxPassword.Text.Length = 0 Then
             MsgBox("Please enter your user name and password.", MsgBoxStyle.OkOnly, My.Settings.ApplicationTitle)
             Return
         End If
         Try
-            Using service As New SalesPeriodWebService()
+            ' The service goes through the proxy that the settings name, as every later call does.
+            mainForm.InitiateWebService()
+            Using service As SalesPeriodWebService = mainForm.salesPeriodService
                 If Not service.ValidateUser(uxUserName.Text.Trim(), uxPassword.Text, userId) Then
                     MsgBox("The user name or password is incorrect.", MsgBoxStyle.OkOnly, My.Settings.ApplicationTitle)
+                    Return
+                End If
+                ' Status 1 is an active account; the service tells the user why any other is not.
+                If service.GetCustomerAccountStatus(userId, message) <> 1 Then
+                    MsgBox(message, MsgBoxStyle.OkOnly, My.Settings.ApplicationTitle)
                     Return
                 End If
                 With service.GetCustomerInformation(userId).Tables(0).Rows(0)
@@ -68,6 +76,7 @@ Public Class LoginForm
         mainForm.uxUserInfo.Text = "User signed in: " & uxUserName.Text.Trim()
         uxPassword.Text = String.Empty
         mainForm.isSignedIn = True
+        mainForm.NotifyIcon1.Text = My.Settings.ApplicationTitle
         ' The connection check keeps the channel open from now on, not only after the first push.
         mainForm.TimerChechTCPConnection.Enabled = True
         ' LastWindowPosition holds 0 for a normal window and 2 for a maximized one, as
@@ -100,6 +109,9 @@ Public Class LoginForm
             password = RegistryProxyValues.proxyPassword
         End If
         client = ProxyClientFactory.CreateProxyClient(channelProxy, RegistryProxyValues.proxyServerName, RegistryProxyValues.proxyPortNumber).Connect(My.Settings.AlertServerName, My.Settings.AlertServerPort, userName, password)
+        ' The handshake keeps the library's timeouts; then the channel waits for pushes as long
+        ' as it takes (0 is no time limit).
+        client.ReceiveTimeout = 0
         Dim reader As New Thread(AddressOf ReadMessages)
         reader.IsBackground = True
         reader.Start(client)

@@ -93,7 +93,7 @@ Partial Public Class MainForm
         My.Settings.Reload()
     End Sub
 
-    Private Sub InitiateWebService()
+    Friend Sub InitiateWebService()
         Try
             salesPeriodService = New com.zalvovan.secure.SalesPeriodWebService()
             If RegistryProxyValues.enableHTTPProxy Or RegistryProxyValues.enableSocksProxy Then
@@ -201,6 +201,8 @@ Partial Public Class MainForm
                 BoldSourcesTriggersFont(newAlertsView)
                 NotifyIcon1.Icon = My.Resources.RunningALERT_16x16
                 _hasNewAlerts = True
+            Else
+                NotifyIcon1.Icon = My.Resources.RunningNOAlert_16x16
             End If
             newAlertsView.Dispose()
             ' These flags are set only after every step succeeded. Any exception leaves them

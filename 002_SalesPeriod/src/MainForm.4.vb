@@ -483,6 +483,12 @@ Partial Public Class MainForm
 #End Region
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click, menuContextExit.Click
+        ' Until a sign-in the window was never shown, and Close would only dispose it; the program
+        ' ends as MainForm_FormClosing ends it.
+        If Not isSignedIn Then
+            NotifyIcon1.Visible = False
+            End
+        End If
         Me.Close()
     End Sub
 
@@ -567,17 +573,19 @@ Partial Public Class MainForm
     ''' blocks, and Tick runs on the UI thread, so the channel is opened again on a pool thread.
     ''' </summary>
     Private Sub TimerChechTCPConnection_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerChechTCPConnection.Tick
-        If loginForm.client.Client.Poll(0, SelectMode.SelectRead) AndAlso loginForm.client.Client.Available = 0 Then
+        ' A channel that ReconnectChannel closed and could not open again is no longer connected.
+        If Not loginForm.client.Connected OrElse loginForm.client.Client.Poll(0, SelectMode.SelectRead) AndAlso loginForm.client.Client.Available = 0 Then
             ThreadPool.QueueUserWorkItem(AddressOf ReconnectChannel)
         End If
     End Sub
 
     ''' <summary>
-    ''' Connects the alert channel again and tells the server whose it is, so that its pushes
-    ''' resume. A server still away is tried again on the next tick.
+    ''' Closes the dropped alert channel, connects it again and tells the server whose it is, so
+    ''' that its pushes resume. A server still away is tried again on the next tick.
     ''' </summary>
     Private Sub ReconnectChannel(ByVal state As Object)
         Try
+            loginForm.client.Close()
             loginForm.OpenChannel()
             loginForm.SendMessage("[Initialized]|" & customer.SalesPeriodId.ToString() & "|")
         Catch ex As Exception

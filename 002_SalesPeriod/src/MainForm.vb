@@ -65,7 +65,7 @@ Partial Public Class MainForm
     Private alertsView As DataView
     Private currentAlert As Integer
     'creating a webserice reference 
-    Private salesPeriodService As SalesPeriodWebService
+    Friend salesPeriodService As SalesPeriodWebService
     ''' <summary>
     ''' This is the Visual Basic Collection, not a generic list: its indexes start at 1, and string
     ''' keys are matched without regard to case.

@@ -135,6 +135,18 @@ Public Class AlertTests
         End Try
     End Sub
 
+    <Fact>
+    Sub APushLongAfterTheChannelOpenedIsStillTaken()
+        Dim login As LoginForm = SignIn()
+        Try
+            ' Longer than the library's 60 s receive timeout.
+            Threading.Thread.Sleep(62000)
+            PushAlert(login.mainForm, "LateCo")
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
     Private Shared Function Answers(ByVal log As String) As Integer
         Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return reader.ReadToEnd().Split(vbLf).Count(Function(line) line.EndsWith("says [New Data Received]"))

@@ -105,12 +105,14 @@ Public Class HandlerTests
             ' The channel is moved to a server of the test's own, which then drops it.
             SalesPeriod.My.MySettings.Default("AlertServerPort") = CType(server.LocalEndpoint, IPEndPoint).Port
             login.OpenChannel()
+            Dim dropped As TcpClient = login.client
             server.AcceptTcpClient().Close()
             Assert.True(main.TimerChechTCPConnection.Enabled)
             Assert.True(Pump(Function() login.client.Client.Poll(0, SelectMode.SelectRead)))
             CallPrivate(main, "TimerChechTCPConnection_Tick", main.TimerChechTCPConnection, EventArgs.Empty)
             Dim again As TcpClient = server.AcceptTcpClient()
             Assert.Equal("[Initialized]|1001|", New StreamReader(again.GetStream()).ReadLine())
+            Assert.False(dropped.Connected)
         Finally
             server.Stop()
             SalesPeriod.My.MySettings.Default("AlertServerPort") = 8732

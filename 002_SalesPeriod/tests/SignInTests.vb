@@ -16,6 +16,7 @@ Public Class SignInTests
             ' Source 12 has new alerts: its node is bold and the tray shows the alert icon.
             Assert.True(main.uxTree.Nodes("HeadNode").Nodes("12").NodeFont.Bold)
             Assert.Equal(SalesPeriod.My.Resources.RunningALERT_16x16.ToBitmap().GetPixel(8, 8), main.NotifyIcon1.Icon.ToBitmap().GetPixel(8, 8))
+            Assert.Equal("SalesPeriod", main.NotifyIcon1.Text)
         Finally
             SignOut(login)
         End Try
@@ -24,7 +25,8 @@ Public Class SignInTests
     <Theory>
     <InlineData("demo", "wrong", "The user name or password is incorrect.")>
     <InlineData("demo", "", "Please enter your user name and password.")>
-    Sub AWrongOrEmptyPasswordIsToldAndKeepsTheSignInWindow(ByVal user As String, ByVal password As String, ByVal message As String)
+    <InlineData("suspended", "suspended123", "This account is suspended. Please contact your SalesPeriod administrator.")>
+    Sub AWrongOrEmptyPasswordOrAnInactiveAccountIsToldAndKeepsTheSignInWindow(ByVal user As String, ByVal password As String, ByVal message As String)
         Answer(DialogResult.OK)
         Dim login As LoginForm = SignIn(user, password)
         Assert.Equal(message, Answered.Single())

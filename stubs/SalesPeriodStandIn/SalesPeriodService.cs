@@ -19,7 +19,7 @@ public sealed class Store
     static readonly (string Table, string Columns)[] Schema =
     {
         ("Users", "UserName Password UserId:guid SalesPeriodId:int"),
-        ("Customers", "SalesPeriodId:int CustomerName FirstName MiddleInitial LastName Address Address2 City State PostalCode Country Telephone FaxNumber Email"),
+        ("Customers", "SalesPeriodId:int CustomerName FirstName MiddleInitial LastName Address Address2 City State PostalCode Country Telephone FaxNumber Email AccountStatus:int AccountMessage"),
         ("UserIds", "SalesPeriodId:int UserAlertTimeStamp:int UserTriggerTimeStamp:int UserSourceTimeStamp:int UserAlertId:int"),
         ("Sources", "OrderDetails_SalesPeriod_SourceId:int lnk_OrderDetails_SalesPeriodId:int Source_Name Source_Creator Source_CreationDateTime:date lnk_SourceStatusId:int lnk_SourceTypeId:int SourceStatusName ChangeStamp:int"),
         ("Triggers", "OrderDetails_SalesPeriod_Sources_TriggerId:int lnk_OrderDetails_SalesPeriod_SourceId:int Trigger_Name Trigger_Creator Trigger_CreationDateTime:date lnk_TriggerStatusId:int lnk_TriggerTypeId:int TriggerStatusName ChangeStamp:int"),
@@ -109,6 +109,16 @@ public sealed class Store
             ds.Tables.Add(Copy("Customers", rows.Take(1)));
             ds.Tables[0].TableName = "CustomerInformation";
             return ds;
+        }
+    }
+
+    public (int Status, string Message) GetCustomerAccountStatus(Guid userId)
+    {
+        lock (_gate)
+        {
+            var u = Rows("Users").FirstOrDefault(r => (Guid)r["UserId"] == userId);
+            var c = u == null ? null : Rows("Customers").FirstOrDefault(r => (int)r["SalesPeriodId"] == (int)u["SalesPeriodId"]);
+            return c == null ? (0, "No account was found for this user.") : ((int)c["AccountStatus"], (string)c["AccountMessage"]);
         }
     }
 
@@ -296,6 +306,15 @@ public sealed class SalesPeriodWebService
         userId = id ?? Guid.Empty;
         Program.Log($"soap: ValidateUser({username}) -> {id.HasValue}");
         return id.HasValue;
+    }
+
+    [OperationContract(Action = "http://salesperiod.com/GetCustomerAccountStatus")]
+    [return: MessageParameter(Name = "GetCustomerAccountStatusResult")]
+    public int GetCustomerAccountStatus(Guid userId, ref string message)
+    {
+        (var status, message) = _store.GetCustomerAccountStatus(userId);
+        Program.Log($"soap: GetCustomerAccountStatus({userId}) -> {status}");
+        return status;
     }
 
     [OperationContract(Action = "http://salesperiod.com/GetCustomerInformation")]
