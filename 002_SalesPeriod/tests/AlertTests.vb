@@ -40,7 +40,7 @@ Public Class AlertTests
         Dim login As LoginForm = SignIn()
         Dim main As MainForm = login.mainForm
         Try
-            ClickSource11(main)
+            ClickSource(main, "11")
             Assert.Equal(New List(Of String) From {"21", "22"}, Bound(main.uxGridTriggers, "OrderDetails_SalesPeriod_Sources_TriggerId"))
             Assert.All(Bound(main.uxGridAlerts, "lnk_OrderDetails_SalesPeriod_Sources_TriggerId"), Sub(id) Assert.Equal("21", id))
             CallPrivate(main, "uxGridTriggers_CellClick", main.uxGridTriggers, New DataGridViewCellEventArgs(0, 1))
@@ -58,7 +58,7 @@ Public Class AlertTests
         Try
             Dim archived As Integer = PushAlert(main, "ArchiveCo")(0)
             Dim deleted As Integer = PushAlert(main, "DeleteCo")(0)
-            ClickSource11(main)
+            ClickSource(main, "11")
             main.TabControl1.SelectedIndex = 1
             main.TabControl3.SelectedIndex = 1
             Tick(main.uxGridAlerts, "SelectAlerts", archived)
@@ -86,8 +86,7 @@ Public Class AlertTests
         Dim main As MainForm = login.mainForm
         Try
             ' Source 12's second trigger, 24, has one alert, 105, which is new.
-            Dim source12 As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("12")
-            CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, source12))
+            ClickSource(main, "12")
             main.TabControl1.SelectedIndex = 1
             main.TabControl3.SelectedIndex = 1
             ' A click on the second trigger's row makes it the one selected, and shows its alerts.

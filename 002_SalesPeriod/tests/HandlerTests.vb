@@ -10,7 +10,7 @@ Public Class HandlerTests
         Dim main As MainForm = login.mainForm
         Try
             Dim alert As DataRow = PushAlert(main, "MarkCo")
-            ClickSource11(main)
+            ClickSource(main, "11")
             main.TabControl1.SelectedIndex = 1
             main.TabControl3.SelectedIndex = 1
             Answer(DialogResult.OK)
@@ -40,7 +40,7 @@ Public Class HandlerTests
         Dim main As MainForm = login.mainForm
         Try
             Dim alert As DataRow = PushAlert(main, "UnarchiveCo")
-            ClickSource11(main)
+            ClickSource(main, "11")
             main.TabControl1.SelectedIndex = 1
             main.TabControl3.SelectedIndex = 1
             Tick(main.uxGridAlerts, "SelectAlerts", alert(0))

@@ -112,9 +112,9 @@ Module Harness
         Return Alerts(main).Select("Alert_CompanyName = '" & company & "'")(0)
     End Function
 
-    ''' <summary>Shows source 11's triggers (21 and 22) and trigger 21's alerts, as a click on its row does.</summary>
-    Sub ClickSource11(ByVal main As MainForm)
-        Dim index As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf("11")
+    ''' <summary>Shows the source's triggers and its first trigger's alerts, as a click on its row does.</summary>
+    Sub ClickSource(ByVal main As MainForm, ByVal sourceId As String)
+        Dim index As Integer = Bound(main.uxGridSources, "OrderDetails_SalesPeriod_SourceId").IndexOf(sourceId)
         CallPrivate(main, "uxGridSources_CellClick", main.uxGridSources, New DataGridViewCellEventArgs(0, index))
     End Sub
 

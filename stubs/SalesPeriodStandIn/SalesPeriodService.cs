@@ -71,6 +71,11 @@ public sealed class Store
         var ids = SourcesOf(sp).Select(r => (int)r[SourceId]).ToHashSet();
         return Rows("Alerts").Where(r => ids.Contains((int)r["SourceId"]));
     }
+    DataRow CustomerOf(Guid userId)
+    {
+        var u = Rows("Users").FirstOrDefault(r => (Guid)r["UserId"] == userId);
+        return u == null ? null : Rows("Customers").FirstOrDefault(r => (int)r["SalesPeriodId"] == (int)u["SalesPeriodId"]);
+    }
     DataRow Find(string table, string idColumn, int id) => Rows(table).FirstOrDefault(r => (int)r[idColumn] == id);
     int SalesPeriodOfSource(int sourceId) => (int)Find("Sources", SourceId, sourceId)["lnk_OrderDetails_SalesPeriodId"];
     static int MaxOf(IEnumerable<DataRow> rows, string column) => rows.Select(r => (int)r[column]).DefaultIfEmpty(0).Max();
@@ -102,11 +107,9 @@ public sealed class Store
     {
         lock (_gate)
         {
-            var u = Rows("Users").FirstOrDefault(r => (Guid)r["UserId"] == userId);
-            var rows = u == null ? Enumerable.Empty<DataRow>()
-                : Rows("Customers").Where(r => (int)r["SalesPeriodId"] == (int)u["SalesPeriodId"]);
+            var c = CustomerOf(userId);
             var ds = new DataSet();
-            ds.Tables.Add(Copy("Customers", rows.Take(1)));
+            ds.Tables.Add(Copy("Customers", c == null ? Enumerable.Empty<DataRow>() : new[] { c }));
             ds.Tables[0].TableName = "CustomerInformation";
             return ds;
         }
@@ -116,8 +119,7 @@ public sealed class Store
     {
         lock (_gate)
         {
-            var u = Rows("Users").FirstOrDefault(r => (Guid)r["UserId"] == userId);
-            var c = u == null ? null : Rows("Customers").FirstOrDefault(r => (int)r["SalesPeriodId"] == (int)u["SalesPeriodId"]);
+            var c = CustomerOf(userId);
             return c == null ? (0, "No account was found for this user.") : ((int)c["AccountStatus"], (string)c["AccountMessage"]);
         }
     }
