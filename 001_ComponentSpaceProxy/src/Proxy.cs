@@ -3,6 +3,7 @@
 using System;
 using System.Diagnostics;
 using System.Net;
+using System.Net.Sockets;
 using System.Text;
 
 namespace ComponentSpace.Proxy
@@ -113,9 +114,9 @@ namespace ComponentSpace.Proxy
 				catch (FormatException)
 				{
 					IPHostEntry hostEntry = Dns.GetHostEntry(serverAddress);
-					// The first DNS result is used, which may be IPv6; an empty list throws and is
-					// wrapped below.
-					iPAddress = hostEntry.AddressList[0];
+					// The first IPv4 result is used, as connections are made over IPv4; without
+					// one the first result is, and an empty list throws and is wrapped below.
+					iPAddress = Array.Find(hostEntry.AddressList, address => address.AddressFamily == AddressFamily.InterNetwork) ?? hostEntry.AddressList[0];
 				}
 
 				return iPAddress;

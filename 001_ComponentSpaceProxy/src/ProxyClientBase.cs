@@ -62,6 +62,22 @@ namespace ComponentSpace.Proxy
             }
         }
 
+        /// <summary>
+        ///     Reads count bytes, fewer only when the connection closes first, so that a reply is
+        ///     read whole and no byte that the server sends after it is taken from the stream.
+        /// </summary>
+        protected static int Receive(TcpClient tcpClient, byte[] bytes, int offset, int count)
+        {
+            int received = 0;
+            int bytesRead;
+            while (received < count && (bytesRead = tcpClient.GetStream().Read(bytes, offset + received, count - received)) > 0)
+            {
+                received += bytesRead;
+            }
+
+            return received;
+        }
+
         // Called by the asynchronous connection callback.
         private void ConnectAsyncCallback(IAsyncResult asyncResult)
         {

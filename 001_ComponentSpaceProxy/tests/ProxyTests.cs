@@ -316,5 +316,24 @@ namespace ComponentSpace.Proxy.Tests
 			Assert.Contains("Sending:" + nl + "04 01 1f 90 7f 00 00 01 00" + nl, log.ToString());
 			Assert.Contains("Received:" + nl + "00 5a 00 00 00 00 00 00" + nl, log.ToString());
 		}
+
+		// 9. A server that speaks first: its greeting comes in one packet with the proxy's reply.
+
+		[Theory]
+		[InlineData(ProxyType.Http)]
+		[InlineData(ProxyType.Socks4)]
+		[InlineData(ProxyType.Socks5)]
+		public void AGreetingThatComesWithTheProxyReplyReachesTheCaller(ProxyType type)
+		{
+			var script = new List<string>();
+			if (type == ProxyType.Http) script.AddRange(new[] { "CONNECT 127.0.0.1:8080 HTTP/1.1\r\n\r\n", "HTTP/1.1 200 OK\r\n\r\n" + Pong });
+			if (type == ProxyType.Socks4) script.AddRange(new[] { X("04 01 1F 90 7F 00 00 01 00"), Socks4Granted + Pong });
+			if (type == ProxyType.Socks5) script.AddRange(new[] { X("05 01 00"), X("05 00"), X("05 01 00 01 7F 00 00 01 1F 90"), X(Socks5Granted) + Pong });
+			script.AddRange(new[] { Ping, "" });
+			using (var peer = new Peer(script.ToArray()))
+			{
+				AssertTunnel(Client(type, peer.Port).Connect("127.0.0.1", 8080, null, null));
+			}
+		}
 	}
 }

@@ -90,16 +90,35 @@ namespace ComponentSpace.Proxy.Http
             }
         }
 
+        // Read one line without its line end, or null when the connection closed before it.
+        private static string ReadLine(Stream stream)
+        {
+            StringBuilder line = new StringBuilder();
+            int b;
+            while ((b = stream.ReadByte()) != -1 && b != '\n')
+            {
+                line.Append((char)b);
+            }
+
+            if (b == -1 && line.Length == 0)
+            {
+                return null;
+            }
+
+            return line.ToString().TrimEnd('\r');
+        }
+
         // Receive the HTTP CONNECT reply.
         private void ReceiveHttpConnectReply(TcpClient tcpClient)
         {
             try
             {
-                // Wrap a stream reader with the stream.
-                StreamReader streamReader = new StreamReader(tcpClient.GetStream());
+                // The reply is read a byte at a time, so data that the server sends right after
+                // it stays in the stream.
+                Stream stream = tcpClient.GetStream();
 
                 // Read the http reply line.
-                string httpReply = streamReader.ReadLine();
+                string httpReply = ReadLine(stream);
                 if (httpReply == null)
                 {
                     string trace = "No response was received from the proxy server.";
@@ -140,7 +159,7 @@ namespace ComponentSpace.Proxy.Http
                 while (true)
                 {
                     // Read the http reply header lines until a blank line is reached.                  
-                    httpReply = streamReader.ReadLine();
+                    httpReply = ReadLine(stream);
                     if (httpReply == null)
                     {
                         string trace = "The response received from the proxy server is incomplete.";

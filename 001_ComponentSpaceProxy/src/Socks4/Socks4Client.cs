@@ -175,9 +175,9 @@ namespace ComponentSpace.Proxy.Socks4
 			try
 			{
 				byte[] bytes = new byte[maximumResponseLength];
-				// Only one read is made, and the reply is parsed from whatever bytes it returns,
-				// up to 1024.
-				int n = tcpClient.GetStream().Read(bytes, 0, bytes.Length);
+				// The 8-byte reply is read whole and no further, so data that the server sends
+				// right after it stays in the stream for the caller.
+				int n = Receive(tcpClient, bytes, 0, replyLength);
 
 				// Zero bytes means the proxy closed the connection without replying.
 				if (n <= 0)
@@ -222,6 +222,10 @@ namespace ComponentSpace.Proxy.Socks4
 		/// Far larger than the 8-byte SOCKS 4 reply.
 		/// </summary>
 		private const int maximumResponseLength = 1024;
+		/// <summary>
+		/// The length of a SOCKS 4 reply.
+		/// </summary>
+		private const int replyLength = 8;
 		/// <summary>
 		/// 1080 is the usual SOCKS port.
 		/// </summary>

@@ -215,7 +215,28 @@ namespace ComponentSpace.Proxy.Socks5
 			try
 			{
 				byte[] bytes = new byte[maximumResponseLength];
-				int bytesRead = tcpClient.GetStream().Read(bytes, 0, bytes.Length);
+				// The reply is read to its end and no further, so data that the server sends right
+				// after it stays in the stream: four bytes and the address's first byte, then the
+				// rest of the address, whose length its type gives, and the two-byte port.
+				int bytesRead = Receive(tcpClient, bytes, 0, 5);
+				if (bytesRead == 5)
+				{
+					switch ((AddressType)bytes[3])
+					{
+						case AddressType.IPv4:
+							bytesRead += Receive(tcpClient, bytes, 5, 3 + 2);
+							break;
+
+						case AddressType.DomainName:
+							bytesRead += Receive(tcpClient, bytes, 5, bytes[4] + 2);
+							break;
+
+						case AddressType.IPv6:
+							bytesRead += Receive(tcpClient, bytes, 5, 15 + 2);
+							break;
+					}
+				}
+
 				if (bytesRead <= 0)
 				{
 					string trace = "No response was received from the proxy server.";

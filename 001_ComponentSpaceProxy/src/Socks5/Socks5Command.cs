@@ -120,8 +120,7 @@ namespace ComponentSpace.Proxy.Socks5
 			switch (addressType)
 			{
 				case AddressType.IPv4:
-					// A host name is resolved here through DNS, and the first address returned is
-					// used.
+					// A host name is resolved here through DNS, and its first IPv4 address is used.
 					return Proxy.ResolveAddress(destinationAddress).GetAddressBytes();
 
 				case AddressType.DomainName:
