@@ -26,6 +26,7 @@ Partial Public Class MainForm
             End With
             If frm.DialogResult = System.Windows.Forms.DialogResult.No Then
                 e.Cancel = True
+                frm.Dispose()
             Else
                 NotifyIcon1.Visible = False
                 Me.Dispose()

@@ -249,6 +249,7 @@ Partial Public Class MainForm
                      If alertsView.Count = 0 Then
                         uxTree.Nodes("HeadNode").Nodes(row.Item("lnk_OrderDetails_SalesPeriod_SourceId").ToString).NodeFont = New Font(Font, FontStyle.Regular)
                      End If
+                     alertsView.Dispose()
 
                      ' This is the same count across all sources. The tray icon switches only when
                      ' no active alert remains anywhere.
@@ -353,11 +354,13 @@ Partial Public Class MainForm
    Private Sub SettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
       Dim form2 As Settings = New Settings
       form2.ShowDialog(Me)
+      form2.Dispose()
    End Sub
 
    Private Sub AccountInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccountInfoToolStripMenuItem.Click
       Dim form2 As AccountsInfo = New AccountsInfo
       form2.ShowDialog(Me)
+      form2.Dispose()
    End Sub
 
    Private Sub uxGridSources_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles uxGridSources.CellClick
@@ -424,10 +427,9 @@ Partial Public Class MainForm
    ''' </summary>
    Private Sub uxTree_AfterCollapse(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles uxTree.AfterCollapse
       If _SourcesExpanded.Contains(",") Then
-         _SourcesExpanded = _SourcesExpanded.Replace("," + e.Node.Tag.ToString, "")
-         _SourcesExpanded = _SourcesExpanded.Replace(e.Node.Tag.ToString + ",", "")
+         _SourcesExpanded = ("," + _SourcesExpanded + ",").Replace("," + e.Node.Tag.ToString + ",", ",").Trim(","c)
       Else
-         _SourcesExpanded = _SourcesExpanded.Replace(e.Node.Tag.ToString, "")
+         _SourcesExpanded = ("," + _SourcesExpanded + ",").Replace("," + e.Node.Tag.ToString + ",", ",").Trim(","c)
       End If
    End Sub
 
@@ -437,7 +439,7 @@ Partial Public Class MainForm
    ''' </summary>
    Private Sub uxTree_AfterExpand(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles uxTree.AfterExpand
       If _SourcesExpanded.Contains(",") Then
-         If _SourcesExpanded.Contains("," + e.Node.Tag.ToString) Or _SourcesExpanded.Contains(e.Node.Tag.ToString + ",") Then
+         If ("," + _SourcesExpanded + ",").Contains("," + e.Node.Tag.ToString + ",") Then
             Exit Sub
          Else
             If Not String.IsNullOrEmpty(_SourcesExpanded) Then
@@ -470,7 +472,7 @@ Partial Public Class MainForm
             UpdateBottomPaneInformation(MainForm.Type.Sources, 0)
             uxGridSources.Focus()
 
-         ElseIf uxGridSources.Rows.Count > 0 Then
+         ElseIf uxGridSources.SelectedRows.Count > 0 Then
             'When the focus is on the grid
 
             UpdateBottomPaneInformation(MainForm.Type.Sources, uxGridSources.SelectedRows(0).Index)

@@ -272,9 +272,9 @@ Partial Public Class MainForm
 
                     If isAlertAdded Then
 
-                        ' alertsView is the pop-up queue. It is created here and dropped only by
-                        ' timerAlerts_Tick once every entry has been shown, so alerts arriving
-                        ' while the queue exists are appended to it.
+                        ' alertsView is the pop-up queue. It is created here and dropped by
+                        ' timerAlerts_Tick once every entry has been shown, or after the summary
+                        ' pop-up below, so alerts arriving while the queue exists are appended to it.
                         If alertsView Is Nothing Then
 
                             alerts = New DataTable
@@ -392,9 +392,10 @@ Partial Public Class MainForm
                         Else
                             'show taskbar notifier
                             _taskbarNotifier1.TextRectangle = New Drawing.Rectangle(20, 50, 200, 68)
-                            ' The queue is not cleared here, so these entries stay in alertsView
-                            ' and count toward the next batch.
+                            ' The summary stands for the whole queue, which is then dropped so
+                            ' that the next batch starts a queue of its own.
                             _taskbarNotifier1.Show("", "You have " & alertsView.Count & " new alert(s).", 200, 2700, 200)
+                            alertsView = Nothing
 
                         End If
                     End If

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports SalesPeriod.com.zalvovan.secure
 
 Public Class AlertTests
 
@@ -46,6 +47,15 @@ Public Class AlertTests
             CallPrivate(main, "uxGridTriggers_CellClick", main.uxGridTriggers, New DataGridViewCellEventArgs(0, 1))
             Assert.StartsWith("Trigger Name", main.uxInformation.Text)
             Assert.Equal(New List(Of String) From {"22"}, Bound(main.uxGridAlerts, "lnk_OrderDetails_SalesPeriod_Sources_TriggerId").Distinct().ToList())
+
+            ' On the Sources tab, with the tree focused and no source row selected, as when a push
+            ' removed a source, the inner tab's change picks no row.
+            main.TabControl1.SelectedIndex = 0
+            main.uxTree.Focus()
+            Assert.True(Pump(Function() main.uxTree.Focused))
+            main.uxGridSources.ClearSelection()
+            CallPrivate(main, "TabControl1_SelectedIndexChanged", main.TabControl3, EventArgs.Empty)
+            Assert.Empty(main.uxGridSources.SelectedRows)
         Finally
             SignOut(login)
         End Try
@@ -141,6 +151,29 @@ Public Class AlertTests
             ' Longer than the library's 60 s receive timeout.
             Threading.Thread.Sleep(62000)
             PushAlert(login.mainForm, "LateCo")
+        Finally
+            SignOut(login)
+        End Try
+    End Sub
+
+    <Fact>
+    Sub AfterASummaryOfManyNewAlertsTheNextAlertIsShownByItself()
+        Dim login As LoginForm = SignIn()
+        Dim main As MainForm = login.mainForm
+        Try
+            ' Six alerts come in one batch, as after missed pushes. The stand-in's own pushes wait
+            ' unpumped until then, and bring nothing new afterwards.
+            Using service As New SalesPeriodWebService
+                Dim stamp As Integer = service.GetServerIds(1001).Tables(0).Rows(0)("ServerAlertTimeStamp") + 6
+                For i As Integer = 1 To 6
+                    Standin("alert 22 BatchCo" & i & " Doe Jane")
+                Next
+                Assert.True(Threading.SpinWait.SpinUntil(Function() service.GetServerIds(1001).Tables(0).Rows(0)("ServerAlertTimeStamp") = stamp, 10000))
+                main.GetNewUpdates("[New Alerts]|" & stamp & "|0|0")
+            End Using
+            Assert.Equal("You have 6 new alert(s).", Field(main._taskbarNotifier1, "_text"))
+            PushAlert(main, "LoneCo", 22)
+            Assert.True(Pump(Function() CStr(Field(main._taskbarNotifier1, "_text")).StartsWith("LoneCo")))
         Finally
             SignOut(login)
         End Try
