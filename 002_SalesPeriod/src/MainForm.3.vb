@@ -428,8 +428,8 @@ Partial Public Class MainForm
    Private Sub uxTree_AfterCollapse(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles uxTree.AfterCollapse
       If _SourcesExpanded.Contains(",") Then
          _SourcesExpanded = ("," + _SourcesExpanded + ",").Replace("," + e.Node.Tag.ToString + ",", ",").Trim(","c)
-      Else
-         _SourcesExpanded = ("," + _SourcesExpanded + ",").Replace("," + e.Node.Tag.ToString + ",", ",").Trim(","c)
+      ElseIf _SourcesExpanded = e.Node.Tag.ToString Then
+         _SourcesExpanded = String.Empty
       End If
    End Sub
 
