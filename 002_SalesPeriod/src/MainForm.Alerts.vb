@@ -205,7 +205,7 @@ Partial Public Class MainForm
         Dim isNewAlert As Boolean = False
 
         Dim alerts As DataTable
-        Dim currentRow, tempRow As DataRow
+        Dim currentRow, incomingRow As DataRow
 
         Try
             If Not String.IsNullOrEmpty(message) AndAlso message.StartsWith("[New Alerts]") Then
@@ -294,26 +294,26 @@ Partial Public Class MainForm
 
                         End If
 
-                        For Each tempRow In newData.Tables("Alerts").Rows
+                        For Each incomingRow In newData.Tables("Alerts").Rows
 
                             ' Find needs a primary key on the Alerts table; the first column of
                             ' the incoming row is looked up in it. A known alert is updated in
                             ' place and gets no pop-up; only unknown ones are imported and queued.
-                            currentRow = _mainDataSet.Tables("Alerts").Rows.Find(tempRow.Item(0).ToString())
+                            currentRow = _mainDataSet.Tables("Alerts").Rows.Find(incomingRow.Item(0).ToString())
 
                             If Not currentRow Is Nothing Then
 
-                                Me.UpdateAlertDetails(tempRow, currentRow)
+                                Me.UpdateAlertDetails(incomingRow, currentRow)
                             Else
 
                                 isNewAlert = True
 
 
-                                _mainDataSet.Tables("Alerts").ImportRow(tempRow)
+                                _mainDataSet.Tables("Alerts").ImportRow(incomingRow)
                                 alertsView.AddNew()
-                                alertsView.Item(alertsView.Count - 1)(0) = tempRow.Item(2).ToString()
-                                alertsView.Item(alertsView.Count - 1)(1) = tempRow.Item(3).ToString()
-                                alertsView.Item(alertsView.Count - 1)(2) = tempRow.Item(4).ToString()
+                                alertsView.Item(alertsView.Count - 1)(0) = incomingRow.Item(2).ToString()
+                                alertsView.Item(alertsView.Count - 1)(1) = incomingRow.Item(3).ToString()
+                                alertsView.Item(alertsView.Count - 1)(2) = incomingRow.Item(4).ToString()
 
                             End If
                         Next
@@ -527,9 +527,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ProxySettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProxySettingsToolStripMenuItem.Click
-        Dim form2 As Settings = New Settings
-        form2.uxTabs.SelectedTab = form2.uxProxyPage
-        form2.ShowDialog(Me)
+        Dim settingsForm As Settings = New Settings
+        settingsForm.uxTabs.SelectedTab = settingsForm.uxProxyPage
+        settingsForm.ShowDialog(Me)
     End Sub
 
     ''' <summary>
@@ -866,27 +866,27 @@ Partial Public Class MainForm
     Private Sub UpdateAlertStatus(ByVal alertStatus As Integer, ByVal alertsGrid As DataGridView)
 
 
-        Dim alertIds As String
+        Dim alertIdColumnName As String
         Dim alertIdsBuilder As New System.Text.StringBuilder
 
         Dim hasAlertsSelected As Boolean = False
         Dim alert As DataRow
 
         Dim alertId As Integer = 0
-        Dim alertIdColmnName As String = ""
+        Dim selectColumnName As String = ""
         Dim displayedAlertsView As DataView
 
         ' The grid is told apart by its Name; any grid not named "uxGridAlerts" is handled as the
         ' archive grid.
         If alertsGrid.Name = "uxGridAlerts" Then
 
-            alertIdColmnName = "SelectAlerts"
-            alertIds = "AlertId"
+            selectColumnName = "SelectAlerts"
+            alertIdColumnName = "AlertId"
 
         Else
 
-            alertIdColmnName = "SelectAlertsArchive"
-            alertIds = "ArchiveAlertId"
+            selectColumnName = "SelectAlertsArchive"
+            alertIdColumnName = "ArchiveAlertId"
 
         End If
 
@@ -895,7 +895,7 @@ Partial Public Class MainForm
             For Each row As DataGridViewRow In alertsGrid.Rows
 
                 ' CBool of an empty cell (Nothing) is False, so rows never ticked are skipped.
-                If CBool(row.Cells(alertIdColmnName).Value) Then
+                If CBool(row.Cells(selectColumnName).Value) Then
 
                     hasAlertsSelected = True
 
@@ -903,14 +903,14 @@ Partial Public Class MainForm
                         alertIdsBuilder.Append(",")
                     End If
 
-                    alertIdsBuilder.Append(row.Cells(alertIds).Value.ToString())
+                    alertIdsBuilder.Append(row.Cells(alertIdColumnName).Value.ToString())
 
                     ' alertId comes from a row that is both checked and selected; with several
                     ' such rows the last one wins, with none it stays 0. It only decides whether
                     ' the details pane is cleared.
                     If row.Selected Then
 
-                        alertId = CInt(row.Cells(alertIds).Value.ToString())
+                        alertId = CInt(row.Cells(alertIdColumnName).Value.ToString())
 
                     End If
 

@@ -65,25 +65,25 @@ Partial Public Class MainForm
             boolIsCompanyNodeAdded = True
          End If
          If dbDataSet.Tables.Contains("Sources") Then
-            Dim tdparent As TreeNode = uxTree.Nodes("HeadNode")
+            Dim headNode As TreeNode = uxTree.Nodes("HeadNode")
             Dim row As DataRow
 
             For Each row In dbDataSet.Tables("Sources").Rows
                ' Source nodes are added under the key in column 0 but looked up by
                ' OrderDetails_SalesPeriod_SourceId. Column 0 must hold that id, or every update
                ' would add a duplicate node.
-               If Not tdparent.Nodes.ContainsKey(row.Item("OrderDetails_SalesPeriod_SourceId").ToString) Then
-                  tdparent.Nodes.Add(row.Item(0).ToString, row.Item("Source_Name").ToString, 3, 3)
-                  tdparent.Nodes(row.Item(0).ToString).Tag = row.Item(0).ToString 'salesitem id
+               If Not headNode.Nodes.ContainsKey(row.Item("OrderDetails_SalesPeriod_SourceId").ToString) Then
+                  headNode.Nodes.Add(row.Item(0).ToString, row.Item("Source_Name").ToString, 3, 3)
+                  headNode.Nodes(row.Item(0).ToString).Tag = row.Item(0).ToString 'salesitem id
                ElseIf row.Item("lnk_SourceStatusId").ToString = 2 Or row.Item("lnk_SourceStatusId").ToString = 3 Or row.Item("lnk_SourceStatusId").ToString > 10 Then
 
                   ' A status of 2, 3 or above 10 means the source is removed. The grid filters
                   ' below exclude the same set, so the tree and the grids stay in step.
-                  tdparent.Nodes.RemoveByKey(row.Item(0).ToString)
+                  headNode.Nodes.RemoveByKey(row.Item(0).ToString)
 
                   ' When the last source is gone, nothing is left to describe, so the detail pane
                   ' is cleared.
-                  If tdparent.Nodes.Count = 0 Then
+                  If headNode.Nodes.Count = 0 Then
                      uxInformation.Text = String.Empty
                   End If
                   ' At most one grid row matches a source id. The loop exits right after removing
@@ -98,9 +98,9 @@ Partial Public Class MainForm
 
                            ' No trigger matches the filter TriggerId = 0, so the triggers grid is
                            ' emptied while the removed source was selected.
-                           Dim indexView As New DataView(_mainDataSet.Tables("Triggers"), "OrderDetails_SalesPeriod_Sources_TriggerId = 0", Nothing, DataViewRowState.CurrentRows)
-                           uxGridTriggers.DataSource = indexView
-                           indexView = Nothing
+                           Dim noTriggersView As New DataView(_mainDataSet.Tables("Triggers"), "OrderDetails_SalesPeriod_Sources_TriggerId = 0", Nothing, DataViewRowState.CurrentRows)
+                           uxGridTriggers.DataSource = noTriggersView
+                           noTriggersView = Nothing
                            uxGridSources.Rows.Remove(sourcesRow)
                            'If A source is currently selected in the grid source and the tab is Tree
                            If TabControl1.SelectedIndex = 0 AndAlso uxGridSources.Rows.Count > 0 Then
@@ -145,17 +145,17 @@ Partial Public Class MainForm
                   _sourceIdsToSkip += row.Item(0).ToString
                   ' This counts active alerts (status 1, state 1) that do not belong to any
                   ' skipped trigger or source. Only the change to the no-alert icon is made here.
-                  Dim alertsView As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
+                  Dim activeAlertsView As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
                            " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" + _
                            _triggerIdsToSkip + ") And SourceId not in (" + _
                            _sourceIdsToSkip + ")", Nothing, DataViewRowState.CurrentRows)
 
-                  If alertsView.Count = 0 Then
+                  If activeAlertsView.Count = 0 Then
                      NotifyIcon1.Icon = My.Resources.RunningNOAlert_16x16
                   End If
-                  alertsView.Dispose()
+                  activeAlertsView.Dispose()
                Else
-                  tdparent.Nodes(row.Item(0).ToString).Text = row.Item("Source_Name").ToString
+                  headNode.Nodes(row.Item(0).ToString).Text = row.Item("Source_Name").ToString
 
                   If uxInformation.Tag IsNot Nothing AndAlso _
                      uxInformation.Tag.ToString.Equals(row.Item("OrderDetails_SalesPeriod_SourceId").ToString) Then
@@ -175,32 +175,32 @@ Partial Public Class MainForm
                   End If
                End If
             Next
-            tdparent = Nothing
+            headNode = Nothing
 
          End If
 
          If dbDataSet.Tables.Contains("Triggers") Then
-            Dim trichildnode As TreeNode
+            Dim sourceNode As TreeNode
             Dim row As DataRow
             For Each row In dbDataSet.Tables("Triggers").Rows
                ' Column 1 of a trigger row is its source id. The string indexer returns Nothing
                ' for a missing key, so triggers whose source has no node are skipped.
-               trichildnode = uxTree.Nodes("HeadNode").Nodes(row.Item(1).ToString)
-               If Not trichildnode Is Nothing Then
+               sourceNode = uxTree.Nodes("HeadNode").Nodes(row.Item(1).ToString)
+               If Not sourceNode Is Nothing Then
                   ' Trigger keys are the source id followed by the trigger id, for example source
                   ' 12 and trigger 3 give "123". The Tag of a source node holds the same id as its
                   ' key, so both spellings build the same key.
-                  If Not trichildnode.Nodes.ContainsKey(row.Item(1).ToString + row.Item(0).ToString) Then
-                     trichildnode.Nodes.Add(trichildnode.Tag.ToString + row.Item(0).ToString, row.Item("Trigger_Name"), 4, 4)
-                     trichildnode.Nodes.Item(trichildnode.Tag.ToString + row.Item(0).ToString).Tag = row.Item(0).ToString ' salesItem ID
+                  If Not sourceNode.Nodes.ContainsKey(row.Item(1).ToString + row.Item(0).ToString) Then
+                     sourceNode.Nodes.Add(sourceNode.Tag.ToString + row.Item(0).ToString, row.Item("Trigger_Name"), 4, 4)
+                     sourceNode.Nodes.Item(sourceNode.Tag.ToString + row.Item(0).ToString).Tag = row.Item(0).ToString ' salesItem ID
                   ElseIf row.Item("lnk_TriggerStatusId").ToString = 2 Or row.Item("lnk_TriggerStatusId").ToString = 3 Or row.Item("lnk_TriggerStatusId").ToString > 10 Then
                      ' The removal rule is the same as for sources: a status of 2, 3 or above 10.
-                     trichildnode.Nodes.RemoveByKey(row.Item(1).ToString + row.Item(0).ToString)
+                     sourceNode.Nodes.RemoveByKey(row.Item(1).ToString + row.Item(0).ToString)
 
-                     For Each trigrow As DataGridViewRow In uxGridTriggers.Rows                       ' grid triggers is called for two reasons if the selected triggers is to be deleted ,
-                        If trigrow.Cells.Item("TriggerId").Value.ToString.Equals(row.Item("OrderDetails_SalesPeriod_Sources_TriggerId").ToString) Then
-                           If trigrow.Selected Then                                     ' the child windows too.this point is reached either due to deleted trigger or deleted source
-                              uxGridTriggers.Rows.Remove(trigrow)
+                     For Each triggerRow As DataGridViewRow In uxGridTriggers.Rows                       ' grid triggers is called for two reasons if the selected triggers is to be deleted ,
+                        If triggerRow.Cells.Item("TriggerId").Value.ToString.Equals(row.Item("OrderDetails_SalesPeriod_Sources_TriggerId").ToString) Then
+                           If triggerRow.Selected Then                                     ' the child windows too.this point is reached either due to deleted trigger or deleted source
+                              uxGridTriggers.Rows.Remove(triggerRow)
                               DisplayAlertsByTrigger(0, True, True)
                               ' Tab 1 with inner tab 0 means the triggers grid is visible. Only
                               ' then is another trigger picked in place of the removed one.
@@ -208,23 +208,23 @@ Partial Public Class MainForm
                                  uxGridTriggers.Rows(0).Selected = True
                                  UpdateBottomPaneInformation(MainForm.Type.Triggers, 0)
                                  DisplayAlertsByTrigger(CInt(uxGridTriggers.Rows.Item(0).Cells.Item("TriggerId").Value.ToString), True, True)
-                                 uxTree.SelectedNode = trichildnode.Nodes(0)
+                                 uxTree.SelectedNode = sourceNode.Nodes(0)
                               ElseIf TabControl1.SelectedIndex = 1 And TabControl3.SelectedIndex = 0 And uxGridTriggers.Rows.Count = 0 Then
                                  DisplayAlertsByTrigger(0, True, True)
-                                 uxTree.SelectedNode = trichildnode
+                                 uxTree.SelectedNode = sourceNode
                                  TabControl3.SelectedIndex = 0
                                  TabControl1.SelectedIndex = 0
                                  ' With no triggers left, the grid is rebound to the parent
                                  ' source's triggers and the view returns to the tree.
-                                 Dim trigView As New DataView(_mainDataSet.Tables("Triggers"), "lnk_OrderDetails_SalesPeriod_SourceId = " + trichildnode.Tag.ToString, Nothing, DataViewRowState.CurrentRows)
+                                 Dim trigView As New DataView(_mainDataSet.Tables("Triggers"), "lnk_OrderDetails_SalesPeriod_SourceId = " + sourceNode.Tag.ToString, Nothing, DataViewRowState.CurrentRows)
                                  uxGridTriggers.DataSource = trigView
                                  trigView = Nothing
                               ElseIf TabControl1.SelectedIndex = 1 And (TabControl3.SelectedIndex = 1 Or TabControl3.SelectedIndex = 2) Then
                                  uxInformation.Text = String.Empty
-                                 uxTree.SelectedNode = trichildnode
+                                 uxTree.SelectedNode = sourceNode
                                  TabControl3.SelectedIndex = 0
                                  TabControl1.SelectedIndex = 0
-                                 Dim trigView As New DataView(_mainDataSet.Tables("Triggers"), "lnk_OrderDetails_SalesPeriod_SourceId = " + trichildnode.Tag.ToString, Nothing, DataViewRowState.CurrentRows)
+                                 Dim trigView As New DataView(_mainDataSet.Tables("Triggers"), "lnk_OrderDetails_SalesPeriod_SourceId = " + sourceNode.Tag.ToString, Nothing, DataViewRowState.CurrentRows)
                                  uxGridTriggers.DataSource = trigView
                                  trigView = Nothing
                               End If
@@ -241,31 +241,31 @@ Partial Public Class MainForm
 
                      ' This counts active alerts still left under the removed trigger's source.
                      ' When none remain, that source's node is drawn in regular weight.
-                     Dim alertsView As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
+                     Dim sourceAlertsView As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
                               " And SourceId = " + row.Item("lnk_OrderDetails_SalesPeriod_SourceId").ToString + _
                               " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" + _
                               _triggerIdsToSkip + ") And SourceId not in (" + _
                               _sourceIdsToSkip + ")", Nothing, DataViewRowState.CurrentRows)
-                     If alertsView.Count = 0 Then
+                     If sourceAlertsView.Count = 0 Then
                         uxTree.Nodes("HeadNode").Nodes(row.Item("lnk_OrderDetails_SalesPeriod_SourceId").ToString).NodeFont = New Font(Font, FontStyle.Regular)
                      End If
-                     alertsView.Dispose()
+                     sourceAlertsView.Dispose()
 
                      ' This is the same count across all sources. The tray icon switches only when
                      ' no active alert remains anywhere.
-                     Dim alertsView1 As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
+                     Dim activeAlertsView As New DataView(_mainDataSet.Tables("Alerts"), " lnk_AlertStatusId=1 and lnk_AlertStateId=1 " + _
                                                   " And lnk_OrderDetails_SalesPeriod_Sources_TriggerId not in (" + _
                                                   _triggerIdsToSkip + ") And SourceId not in (" + _
                                                   _sourceIdsToSkip + ")", Nothing, DataViewRowState.CurrentRows)
 
-                     If alertsView1.Count = 0 Then
+                     If activeAlertsView.Count = 0 Then
                         NotifyIcon1.Icon = My.Resources.RunningNOAlert_16x16
                      End If
 
-                     alertsView1.Dispose()
+                     activeAlertsView.Dispose()
 
                   Else
-                     trichildnode.Nodes(row.Item(1).ToString + row.Item(0).ToString).Text = row.Item("Trigger_Name")
+                     sourceNode.Nodes(row.Item(1).ToString + row.Item(0).ToString).Text = row.Item("Trigger_Name")
                      ' uxInformation.Tag holds the id of the item whose details are shown. The
                      ' pane is rewritten only when it shows this trigger.
                      If uxInformation.Tag IsNot Nothing AndAlso _
@@ -352,15 +352,15 @@ Partial Public Class MainForm
    End Sub
 
    Private Sub SettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsToolStripMenuItem.Click
-      Dim form2 As Settings = New Settings
-      form2.ShowDialog(Me)
-      form2.Dispose()
+      Dim settingsForm As Settings = New Settings
+      settingsForm.ShowDialog(Me)
+      settingsForm.Dispose()
    End Sub
 
    Private Sub AccountInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccountInfoToolStripMenuItem.Click
-      Dim form2 As AccountsInfo = New AccountsInfo
-      form2.ShowDialog(Me)
-      form2.Dispose()
+      Dim accountsInfoForm As AccountsInfo = New AccountsInfo
+      accountsInfoForm.ShowDialog(Me)
+      accountsInfoForm.Dispose()
    End Sub
 
    Private Sub uxGridSources_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles uxGridSources.CellClick
