@@ -210,8 +210,6 @@ Partial Public Class MainForm
         Try
             If Not String.IsNullOrEmpty(message) AndAlso message.StartsWith("[New Alerts]") Then
 
-                newData = New DataSet
-
                 'Compare after parsing server timestamps
 
                 If Integer.Parse(message.Split("|")(1)) > _UserAlertTimeStamp Then
@@ -641,10 +639,10 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub uxSelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxSelectAllAlerts.CheckedChanged
 
-        If Me.uxSelectAllAlerts.Checked() Then
+        If Me.uxSelectAllAlerts.Checked Then
 
-            For Each row As DataGridViewRow In Me.uxGridAlerts.Rows()
-                row.Cells("SelectAlerts").Value() = True
+            For Each row As DataGridViewRow In Me.uxGridAlerts.Rows
+                row.Cells("SelectAlerts").Value = True
             Next
 
             _AlertUnselected = False
@@ -652,8 +650,8 @@ Partial Public Class MainForm
         Else
 
             If Not _AlertUnselected Then
-                For Each row As DataGridViewRow In Me.uxGridAlerts.Rows()
-                    row.Cells("SelectAlerts").Value() = False
+                For Each row As DataGridViewRow In Me.uxGridAlerts.Rows
+                    row.Cells("SelectAlerts").Value = False
                 Next
 
 
@@ -664,19 +662,19 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub uxArchive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxAddToArchive.Click
-        UpdateAlertStatus(4, uxGridAlerts)
+        UpdateAlertStatus(alertsArchived, uxGridAlerts)
     End Sub
 
     Private Sub uxDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxDeleteAlerts.Click
-        UpdateAlertStatus(2, uxGridAlerts)
+        UpdateAlertStatus(alertsDeleted, uxGridAlerts)
     End Sub
 
     Private Sub uxDeleteArchiveAlerts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxDeleteArchiveAlerts.Click
-        UpdateAlertStatus(2, uxGridArchiveAlerts)
+        UpdateAlertStatus(alertsDeleted, uxGridArchiveAlerts)
     End Sub
 
     Private Sub uxUnArchive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxUnArchive.Click
-        UpdateAlertStatus(1, uxGridArchiveAlerts)
+        UpdateAlertStatus(alertsActive, uxGridArchiveAlerts)
     End Sub
 
     Private Sub uxMarkRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxMarkRead.Click
@@ -860,7 +858,7 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Sends the ids of all checked rows in alertsGrid, joined as e.g. "12,15,31", to the service
-    ''' with the new status (2 delete, 4 archive, 1 unarchive, per the messages below), then mirrors
+    ''' with the new status (alertsDeleted, alertsArchived, or alertsActive to unarchive), then mirrors
     ''' the change in the Alerts table and refreshes the grids, tree fonts and tray icon.
     ''' </summary>
     Private Sub UpdateAlertStatus(ByVal alertStatus As Integer, ByVal alertsGrid As DataGridView)
@@ -926,7 +924,7 @@ Partial Public Class MainForm
             End If
 
             ' Only deletion asks for confirmation; archiving proceeds at once.
-            If hasAlertsSelected And alertStatus = 2 Then
+            If hasAlertsSelected And alertStatus = alertsDeleted Then
 
                 If MsgBox("Are you sure you want to delete selected alerts?", MsgBoxStyle.YesNo, My.Settings.ApplicationTitle) = MsgBoxResult.No Then
                     Return
@@ -964,13 +962,13 @@ Partial Public Class MainForm
 
             Next
 
-            If alertStatus = 4 Then
+            If alertStatus = alertsArchived Then
 
                 ' Every refresh below uses the trigger whose alerts the grids show, the selected row
                 ' of uxGridTriggers; with no trigger selected this throws and ends in the catch block.
                 Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
-            ElseIf alertStatus = 2 And alertsGrid.Name = "uxGridAlerts" Then
+            ElseIf alertStatus = alertsDeleted And alertsGrid.Name = "uxGridAlerts" Then
 
                 Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, False)
 
@@ -1004,7 +1002,7 @@ Partial Public Class MainForm
 
             If alertsGrid.Name = "uxGridAlerts" Then
 
-                If alertStatus = 4 Then
+                If alertStatus = alertsArchived Then
 
                     Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
@@ -1024,7 +1022,7 @@ Partial Public Class MainForm
 
             ElseIf alertsGrid.Name = "uxGridArchiveAlerts" Then
 
-                If alertStatus = 1 Then
+                If alertStatus = alertsActive Then
 
                     Me.DisplayAlertsByTrigger(uxGridTriggers.SelectedRows(0).Cells("TriggerId").Value().ToString(), True, True)
 
@@ -1046,21 +1044,21 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            ' Only statuses 1, 2 and 4 have a message; a failure with any other status shows
+            ' Only these three statuses have a message; a failure with any other status shows
             ' nothing.
-            If alertStatus = 2 Then
+            If alertStatus = alertsDeleted Then
 
                 MsgBox("Unable to delete alerts. Please try again.", MsgBoxStyle.OkCancel, My.Settings.ApplicationTitle)
 
             End If
 
-            If alertStatus = 4 Then
+            If alertStatus = alertsArchived Then
 
                 MsgBox("Unable to move alerts to archive. Please try again.", MsgBoxStyle.OkCancel, My.Settings.ApplicationTitle)
 
             End If
 
-            If alertStatus = 1 Then
+            If alertStatus = alertsActive Then
 
                 MsgBox("Unable to unarchive alerts. Please try again.", MsgBoxStyle.OkCancel, My.Settings.ApplicationTitle)
 
@@ -1085,10 +1083,10 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub uxSelectAllArchiveAlerts_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles uxSelectAllArchiveAlerts.CheckedChanged
 
-        If Me.uxSelectAllArchiveAlerts.Checked() Then
+        If Me.uxSelectAllArchiveAlerts.Checked Then
 
-            For Each row As DataGridViewRow In Me.uxGridArchiveAlerts.Rows()
-                row.Cells("SelectAlertsArchive").Value() = True
+            For Each row As DataGridViewRow In Me.uxGridArchiveAlerts.Rows
+                row.Cells("SelectAlertsArchive").Value = True
             Next
 
             _AlertUnselected = False
@@ -1096,8 +1094,8 @@ Partial Public Class MainForm
         Else
 
             If Not _AlertUnselected Then
-                For Each row As DataGridViewRow In Me.uxGridArchiveAlerts.Rows()
-                    row.Cells("SelectAlertsArchive").Value() = False
+                For Each row As DataGridViewRow In Me.uxGridArchiveAlerts.Rows
+                    row.Cells("SelectAlertsArchive").Value = False
                 Next
 
             End If

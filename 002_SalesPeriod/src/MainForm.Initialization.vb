@@ -53,9 +53,7 @@ Partial Public Class MainForm
         ' While the form is visible and not minimized, only the state is recorded. The size is
         ' saved below only when the form is hidden, as when it is restored from the tray.
         If Me.Visible And Not (WindowState = FormWindowState.Minimized) Then
-            ' WindowState maps Normal to 0, Minimized to 1 and Maximized to 2. This matches the
-            ' literal 2 and 0 stored below.
-            My.Settings.LastWindowPosition = CInt(WindowState)
+            My.Settings.LastWindowPosition = WindowState
             Return
         End If
         If WindowState = FormWindowState.Minimized Then
@@ -75,7 +73,7 @@ Partial Public Class MainForm
                 Show()
                 Me.Focus()
             End If
-            My.Settings.LastWindowPosition = 2
+            My.Settings.LastWindowPosition = FormWindowState.Maximized
             menuContextOpen.Enabled = False
             MenucontextHide.Enabled = True
             My.Settings.ApplicationHeight = Me.Height
@@ -87,7 +85,7 @@ Partial Public Class MainForm
             End If
             My.Settings.ApplicationHeight = Me.Height
             My.Settings.ApplicationWidth = Me.Width
-            My.Settings.LastWindowPosition = 0
+            My.Settings.LastWindowPosition = FormWindowState.Normal
         End If
         ' The settings are written first and then reloaded from the saved values.
         My.Settings.Save()
@@ -141,7 +139,6 @@ Partial Public Class MainForm
                     _userAlertId = CInt(.Rows(0)("UserAlertId"))
                 End With
             End If
-            _mainDataSet = New DataSet()
             _mainDataSet = salesPeriodService.GetData(com.zalvovan.secure.DataType.All, customer.SalesPeriodId, 2, 0, 0, True, 0, 0, True, 0, 0, True)
             Dim keys(1) As DataColumn
             With _mainDataSet
@@ -197,7 +194,7 @@ Partial Public Class MainForm
             End SyncLock
             ' Alerts with state id 1 have their sources and triggers bolded and switch the tray
             ' icon.
-            Dim newAlertsView As New DataView(_mainDataSet.Tables("Alerts"), String.Format("lnk_AlertStateId='1'"), "Alert_DateTimeStamp Desc", DataViewRowState.CurrentRows)
+            Dim newAlertsView As New DataView(_mainDataSet.Tables("Alerts"), "lnk_AlertStateId='1'", "Alert_DateTimeStamp Desc", DataViewRowState.CurrentRows)
             If newAlertsView.Count > 0 Then
                 BoldSourcesTriggersFont(newAlertsView)
                 NotifyIcon1.Icon = My.Resources.RunningALERT_16x16
