@@ -177,28 +177,28 @@ namespace ComponentSpace.Proxy.Socks4
 				byte[] bytes = new byte[maximumResponseLength];
 				// The 8-byte reply is read whole and no further, so data that the server sends
 				// right after it stays in the stream for the caller.
-				int n = Receive(tcpClient, bytes, 0, replyLength);
+				int bytesRead = Receive(tcpClient, bytes, 0, replyLength);
 
 				// Zero bytes means the proxy closed the connection without replying.
-				if (n <= 0)
+				if (bytesRead <= 0)
 				{
-					string error1 = "No response was received from the proxy server.";
-					throw new ProxyException(error1);
+					string error = "No response was received from the proxy server.";
+					throw new ProxyException(error);
 				}
 
 				if (Proxy.TraceEnabled)
 				{
-					Proxy.TraceBytes("Received:", bytes, 0, n);
+					Proxy.TraceBytes("Received:", bytes, 0, bytesRead);
 				}
 
-				Socks4CommandReply socksReply = new Socks4CommandReply(bytes, 0, n);
+				Socks4CommandReply socksReply = new Socks4CommandReply(bytes, 0, bytesRead);
 
 				// Only 0x5A counts as success, and any other byte fails, including values with no
 				// named ReplyCode, which appear as numbers in the message.
 				if (socksReply.ReplyCode != ReplyCode.RequestGranted)
 				{
-					string error2 = "The proxy server returned the error code - " + socksReply.ReplyCode;
-					throw new ProxyException(error2);
+					string error = "The proxy server returned the error code - " + socksReply.ReplyCode;
+					throw new ProxyException(error);
 				}
 			}
 			catch (Exception ex)

@@ -61,8 +61,7 @@ namespace ComponentSpace.Proxy.Socks5
 							break;
 
 						case AddressType.IPv6:
-							byte[] addressBytes = binaryReader.ReadBytes(ipv6AddressLength);
-							serverBoundAddress = new IPAddress(addressBytes).ToString();
+							serverBoundAddress = new IPAddress(binaryReader.ReadBytes(ipv6AddressLength)).ToString();
 							break;
 
 						default:

@@ -75,9 +75,7 @@ namespace ComponentSpace.Proxy.Socks5
 					}
 				}
 
-				byte[] bytes = memoryStream.ToArray();
-
-				return bytes;
+				return memoryStream.ToArray();
 			}
 			catch (Exception exception)
 			{
