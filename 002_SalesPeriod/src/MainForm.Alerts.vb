@@ -528,6 +528,7 @@ Partial Public Class MainForm
         Dim settingsForm As Settings = New Settings
         settingsForm.uxTabs.SelectedTab = settingsForm.uxProxyPage
         settingsForm.ShowDialog(Me)
+        settingsForm.Dispose()
     End Sub
 
     ''' <summary>
